@@ -31,7 +31,7 @@ Partial Public Class FormEmail
     ''' One flag drives every helper control, so after this call they are all shown or all hidden,
     ''' never a mix.
     ''' </summary>
-    Public Sub hide_sike_hilfselement(ByVal check As Boolean)
+    Public Sub setztAnzeige(ByVal check As Boolean)
 
 
         ListBox1.Visible = check
@@ -49,6 +49,21 @@ Partial Public Class FormEmail
         ' pixels and undoes any resize the user made.
         Me.Size = New Point(611, 529)
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows a line in ListBox2, the form's message list, while anzeigeListbox is set. The error
+    ''' variant also writes it to the error log.
+    ''' </summary>
+    Public Sub anzeige_ListBox2_normal(ByVal text As String)
+        If anzeigeListbox Then ListBox2.Items.Add(text)
+    End Sub
+
+    Public Sub anzeige_ListBox2_error(ByVal text As String)
+        anzeige_ListBox2_normal(text)
+        Using p As New class_write_protokoll
+            p.schreibeError(text)
+        End Using
     End Sub
 
 End Class

@@ -212,6 +212,30 @@ Partial Public Class FormEmail
 
     End Sub
 
+    ''' <summary>
+    ''' Whether the ini file exists where class_save_read writes and reads it, beside the program.
+    ''' </summary>
+    Public Function checkIniVorhanden(ByVal nameIni As String) As Boolean
+        Return IO.File.Exists(IO.Path.GetDirectoryName(Application.ExecutablePath) & "\" & nameIni)
+    End Function
+
+    ''' <summary>
+    ''' The next alarm number. counter holds one entry: the day as key and that day's alarms as
+    ''' value, so a new day starts again at 1.
+    ''' </summary>
+    Public Function erzeugeCount() As Integer
+        Dim heute As String = Now.ToString("yyyyMMdd")
+        If counter.IndexOfKey(heute) = -1 Then
+            counter.Clear()
+            count = 0
+        Else
+            count = CInt(counter(heute))
+        End If
+        count += 1
+        counter(heute) = count
+        Return count
+    End Function
+
     Private Sub setzeStyle()
         TabPage1.BackColor = Color.White
         TabPage2.BackColor = Color.White
@@ -343,6 +367,25 @@ Partial Public Class FormEmail
         speicherFTP()
         setWerte_nurSenden()
     End Sub
+    ''' <summary>
+    ''' Hands the e-mail and FTP settings to the sending helper (port 9400): the fields of GroupBox1
+    ''' and GroupBox2 as name=value| pairs, the picture folder and whether e-mail and FTP are active.
+    ''' </summary>
+    Public Sub setWerte_nurSenden()
+        Dim wert As String = ""
+        For Each gb As GroupBox In New GroupBox() {GroupBox1, GroupBox2}
+            For Each c As Control In gb.Controls
+                If TypeOf c Is TextBox Or TypeOf c Is ComboBox Then
+                    wert = wert & c.Name & "=" & c.Text & "|"
+                End If
+            Next
+        Next
+        wert = wert & "TextBox3=" & TextBox3.Text & "|emailaktiv=" & emailaktiv.Checked & "|ftpaktiv=" & ftpaktiv.Checked & "|"
+        Using q As New Client
+            q.uebertrageWerte(9400, wert)
+        End Using
+    End Sub
+
     Private Function speicherFTP() As Boolean
         If checkFTPFelder() = False Then
             Using cm As New class_message_dialog
@@ -377,7 +420,7 @@ Partial Public Class FormEmail
         End If
         Using class_ftp As New class_ftp_upload_neu
             class_ftp.schreibe_FTP_wert(ftpserver.Text, ftpanmeldename.Text, ftpkennwort.Text, ftpport.Text, ftpzielpfad.Text, ftpbilder.Text, "", TextBox3.Text)
-            class_ftp.Upload2(f.ToString, ftpserver.Text & "/" & f.ToString)
+            class_ftp.Upload2(f.ToString, class_ftp.ftpserver & "/" & f.ToString)
         End Using
 
 
@@ -408,6 +451,19 @@ Partial Public Class FormEmail
         removeLastSign(ftpzielpfad)
     End Sub
 
+    Private Sub ftpserver_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ftpserver.Leave
+        removeLastSign(ftpserver)
+    End Sub
+
+    ''' <summary>
+    ''' Drops one trailing "/" or "\", so that a path joined with "/" later has no empty segment.
+    ''' </summary>
+    Private Sub removeLastSign(ByVal tb As TextBox)
+        If tb.Text.EndsWith("/") Or tb.Text.EndsWith("\") Then
+            tb.Text = tb.Text.Substring(0, tb.Text.Length - 1)
+        End If
+    End Sub
+
     ''' <summary>
     ''' Exceptions are ignored so closing always goes ahead.
     ''' </summary>
@@ -428,6 +484,8 @@ Partial Public Class FormEmail
     End Sub
 
     Private Sub FormEmail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load once more when start() hides the window and takes it off the taskbar.
+        If checkStart Then Exit Sub
         Label36.Text = ""
         Label38.Text = ""
         Me.Text = "ixriro_ipWebCamRecorder"

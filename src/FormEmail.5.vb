@@ -176,6 +176,47 @@ Partial Public Class FormEmail
         setzteBlockZeitplaner_deaktiv()
     End Sub
 
+    ''' <summary>
+    ''' Saves the recording option and evaluates it at once with the 1 s first tick of checkZP,
+    ''' which checkZeit_aufz switches off under "nicht aktiv".
+    ''' </summary>
+    Private Sub aufz_nichtaktiv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aufz_nichtaktiv.Click, aufz_immeraktiv.Click
+        save_ZP_GE()
+        checkZP.Interval = 1000
+        checkZP.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Shows the recording plan in the grid, so that Button11 saves it to webcam_zp_aufz.ini.
+    ''' </summary>
+    Private Sub aufz_extraplanen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aufz_extraplanen.Click
+        grobplaner.Text = "Zeit-Planer für Bildaufzeichnung"
+        loadZP(listeFormular_aufz_zp, "webcam_zp_aufz.ini")
+        setzteBlockZeitplaner_aktiv()
+        Button7.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Recording follows the plan the option's text names: the FTP plan for "Planung wie FTP",
+    ''' otherwise the e-mail plan (which "Plan. wie eMail/FTP" shares with FTP).
+    ''' </summary>
+    Private Sub aufz_wieplanen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aufz_wieplanen.Click
+        Dim plan As SortedList = listeFormularEmail_zp
+        If aufz_wieplanen.Text = "Planung wie FTP" Then plan = listeFormularFTP_zp
+        Dim wert As String = ""
+        listeFormular_aufz_zp.Clear()
+        For Each s As String In plan.Keys
+            listeFormular_aufz_zp.Add(s, plan(s))
+            wert = wert & s & "=" & plan(s) & "|"
+        Next
+        Using cs As New class_save_read
+            cs.schreibeIniKomplett("webcam_zp_aufz.ini", wert)
+        End Using
+        save_ZP_GE()
+        checkZP.Interval = 1000
+        checkZP.Enabled = True
+    End Sub
+
     Private Sub immeraktiv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles immeraktiv.Click
         pruefeAbhaengigkeitZP(True)
     End Sub
@@ -416,7 +457,7 @@ Partial Public Class FormEmail
                 beschriftung_grobplaner_email()
                 loadZP(listeFormularEmail_zp, "webcam_zp_email.ini")
             End If
-        ElseIf Button7.Visible = False Then
+        ElseIf Button7.Visible = False And pruefeEinstellZP = True Then
             If emailaktiv.Checked = True Then
                 saveZP(listeFormularEmail_zp, "webcam_zp_email.ini", True)
             Else
@@ -553,6 +594,19 @@ Partial Public Class FormEmail
 
     End Sub
 
+    Private Sub timer_loginFenster_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_loginFenster.Tick
+        timer_loginFenster.Enabled = False
+        LoginForm1.Show()
+    End Sub
+
+    ''' <summary>
+    ''' One shot after start(): the sending helper gets its values once it runs.
+    ''' </summary>
+    Private Sub timer_start_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer_start.Tick
+        timer_start.Enabled = False
+        setWerte_nurSenden()
+    End Sub
+
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         ' One-shot: the timer stops itself on its first tick and resets Timer2_simulator.
         Timer2.Enabled = False
@@ -645,6 +699,13 @@ Partial Public Class FormEmail
     End Sub
 
 
+    ''' <summary>
+    ''' Closing the window runs FormEmail_FormClosing, which ends the helpers.
+    ''' </summary>
+    Private Sub ProgrammBeendenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProgrammBeendenToolStripMenuItem.Click, Button3.Click
+        Me.Close()
+    End Sub
+
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' For example, Label53 = 4 gives VBilder = 250, and 3 gives CInt(333.33) = 333. CInt
         ' throws if the label text is not numeric.
@@ -680,11 +741,104 @@ Partial Public Class FormEmail
         fcd.holePfad(TextBox3)
     End Sub
 
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+        Dim fcd As New class_FolderDialog
+        fcd.holePfad(TextBox4)
+    End Sub
+
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
+        Using ct As New class_testFenster
+            ct.checkURL()
+        End Using
+    End Sub
+
+    ' The slider knobs: cRegler1 (Label51) on the 1..100 scale, cRegler2 (Label54) on 1..30. Both
+    ' exist once start() ran.
+    Private Sub Label51_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label51.MouseDown
+        cRegler1?.setMouse_down()
+    End Sub
+
+    Private Sub Label51_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label51.MouseUp
+        cRegler1?.setMouse_up()
+    End Sub
+
+    Private Sub Label51_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label51.MouseMove
+        cRegler1?.mouse_move(e)
+    End Sub
+
+    Private Sub Label54_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label54.MouseDown
+        cRegler2?.setMouse_down()
+    End Sub
+
+    Private Sub Label54_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label54.MouseUp
+        cRegler2?.setMouse_up()
+    End Sub
+
+    Private Sub Label54_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label54.MouseMove
+        cRegler2?.mouse_move30(e)
+    End Sub
+
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
+        Using p As New class_write_protokoll
+            p.zeigeProtokoll()
+        End Using
+    End Sub
+
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        Dim kauf As New class_sende_email_zum_kauf
+        kauf.sendeEmail(TextBox2.Text)
+    End Sub
+
     Private Sub TreeView1_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterCheck
         Using class1 As New class_archiv
             class1.up_AfterCheck(e)
         End Using
 
+    End Sub
+
+    Private Sub TreeView1_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterExpand
+        Using class1 As New class_archiv
+            class1.up_AfterExpand(e)
+        End Using
+    End Sub
+
+    Private Sub TreeView1_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterCollapse
+        Using class1 As New class_archiv
+            class1.up_AfterCollapse(e)
+        End Using
+    End Sub
+
+    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
+        Using class1 As New class_archiv
+            class1.up_AfterSelect(e)
+        End Using
+    End Sub
+
+    Private Sub Button_aktuallisieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_aktuallisieren.Click
+        Using class1 As New class_archiv
+            class1.up_Button_aktuallisieren_Click(e)
+        End Using
+    End Sub
+
+    Private Sub Button_loeschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_loeschen.Click
+        Using class1 As New class_archiv
+            class1.up_Button_loeschen_Click(e)
+        End Using
+    End Sub
+
+    Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
+        Using class1 As New class_archiv
+            class1.up_CheckBox1_Click(e)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Records a new picture for "Anz. aktualisieren" under the path its tree node will have: the
+    ''' root's text (the picture folder), then the names joined by "\".
+    ''' </summary>
+    Private Sub FileSystemWatcher1_Created(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles FileSystemWatcher1.Created
+        Dim pfad As String = PfadDir & "\" & e.Name.Replace("/", "\")
+        If arrayNewWatch.IndexOfKey(pfad) = -1 Then arrayNewWatch.Add(pfad, Now)
     End Sub
 
 

@@ -105,7 +105,7 @@ Public Class class_archiv
                 Dim schreibXYPfad_Absolut As String = ""
                 For Each VonTeilExpNodesplit As String In arrayNode_part_FullPathExp
 
-                    schreibXYPfad_Absolut &= VonTeilExpNodesplit
+                    schreibXYPfad_Absolut &= If(schreibXYPfad_Absolut = "", "", "\") & VonTeilExpNodesplit
                     If FormEmail.arrayGruppeNode.IndexOfKey(schreibXYPfad_Absolut) > -1 Then
                         FormEmail.arrayGruppeNode.Item(schreibXYPfad_Absolut).Expand()
                     Else
@@ -334,18 +334,16 @@ Public Class class_archiv
         End If
     End Sub
     ''' <summary>
-    ''' Returns every prefix of the path from the third segment on; for example C:\a\b\c.jpg gives
-    ''' C:\a\b and C:\a\b\c.jpg. With fewer than three segments the index error is logged and the
-    ''' list comes back empty.
+    ''' Returns every prefix of the path below the picture folder (the tree's root); for example with
+    ''' the root C:\a, C:\a\b\c.jpg gives C:\a\b and C:\a\b\c.jpg.
     ''' </summary>
     Private Function erzeugeArrayAusFile(ByVal inputFile As Object) As SortedList
         Dim tempList As New SortedList
         Dim arrayHTML() As String = inputFile.Split("\")
         Dim sNodeCheckYDirFullPath2 As String
         Try
-            sNodeCheckYDirFullPath2 = arrayHTML(0) & "\" & arrayHTML(1) & "\" & arrayHTML(2)
-            tempList.Add(sNodeCheckYDirFullPath2, Now)
-            For i = 3 To arrayHTML.Length - 1
+            sNodeCheckYDirFullPath2 = FormEmail.PfadDir
+            For i = FormEmail.PfadDir.Split("\").Length To arrayHTML.Length - 1
                 sNodeCheckYDirFullPath2 = sNodeCheckYDirFullPath2 & "\" & arrayHTML(i)
                 tempList.Add(sNodeCheckYDirFullPath2, Now)
             Next

@@ -413,6 +413,7 @@ Public Class class_portsUndAnwendungen
                 Dim tcpListener As System.Net.Sockets.TcpListener
                 tcpListener = New System.Net.Sockets.TcpListener(ipAddress, Port)
                 tcpListener.Start()
+                tcpListener.Stop()
 
             Catch exc As System.Net.Sockets.SocketException
                 errorArray.Add(Port, Now)
