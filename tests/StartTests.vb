@@ -1,0 +1,58 @@
+Imports System.Threading
+
+Public Class StartTests
+
+    Private Shared Function HelferLaufen() As Integer
+        Dim namen() As String = {"ixriro_alarm", "ixriro_saveimage", "ixriro_archivbild", "ixriro_nursenden"}
+        Return Process.GetProcesses().Count(Function(p) namen.Contains(p.ProcessName))
+    End Function
+
+    <Fact>
+    Public Sub LoginStartsProgramAndHelpers_BeendenEndsThem()
+        Using cp As New class_portsUndAnwendungen
+            cp.killPozesse()
+        End Using
+        LoescheInis()
+        Dim log As String = Path.Combine(ProgrammOrdner(), "ixriro_nursenden.log")
+        If File.Exists(log) Then File.Delete(log)
+
+        Dim app As New Global.WindowsApplication1.My.MyApplication()
+        Dim t As New Thread(Sub() app.Run(New String() {}))
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+
+        Dim login As LoginForm1 = Warte(Function() Application.OpenForms.OfType(Of LoginForm1)().FirstOrDefault(Function(f) f.Visible))
+        Assert.NotNull(login)
+        Dim haupt As FormEmail = Application.OpenForms.OfType(Of FormEmail)().First()
+        login.Invoke(Sub()
+                         login.UsernameTextBox.Text = "admin"
+                         login.PasswordTextBox.Text = "geheim"
+                         login.OK.PerformClick()
+                     End Sub)
+        Assert.NotNull(Warte(Function() If(File.Exists(log) AndAlso File.ReadAllText(log).Contains("received"), "", Nothing)))
+        Assert.Contains("emailaktiv=False|ftpaktiv=False|", File.ReadAllText(log))
+        Assert.Equal(4, HelferLaufen())
+        haupt.Invoke(Sub()
+                         Assert.True(haupt.checkStart)
+                         Assert.False(login.Visible)
+                         Assert.Equal("admin", haupt.camera_ln)
+                         Assert.DoesNotContain(haupt.ListBox2.Items.Cast(Of Object)(), Function(z) z.ToString().StartsWith("f ", StringComparison.OrdinalIgnoreCase))
+                         haupt.Button3.PerformClick()
+                     End Sub)
+        Assert.True(t.Join(20000))
+        Assert.NotNull(Warte(Function() If(HelferLaufen() = 0, "", Nothing), 10))
+    End Sub
+
+    <Fact>
+    Public Sub LoginWithoutPasswordStaysOpen()
+        Ui.Run(Sub()
+                   Login().UsernameTextBox.Text = "admin"
+                   Login().PasswordTextBox.Text = ""
+                   Login().Show()
+                   Login().OK.PerformClick()
+                   Assert.True(Login().Visible)
+                   Assert.False(Fe().checkStart)
+                   Login().Hide()
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,181 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The tests' window thread. The program's classes reach the window through the FormEmail
+''' default instance of their own thread, so every test runs its form code on this one thread.
+''' </summary>
+Public Module Ui
+    Private fenster As Control
+
+    Public Sub Run(ByVal aktion As Action)
+        If fenster Is Nothing OrElse fenster.IsDisposed Then
+            Dim bereit As New ManualResetEventSlim()
+            Dim t As New Thread(Sub()
+                                    fenster = New Control()
+                                    fenster.CreateControl()
+                                    bereit.Set()
+                                    Application.Run()
+                                End Sub)
+            t.SetApartmentState(ApartmentState.STA)
+            t.IsBackground = True
+            t.Start()
+            bereit.Wait()
+        End If
+        Dim fehler As Exception = Nothing
+        fenster.Invoke(Sub()
+                           Try
+                               aktion()
+                           Catch ex As Exception
+                               fehler = ex
+                           End Try
+                       End Sub)
+        If fehler IsNot Nothing Then Throw New Exception(fehler.Message, fehler)
+    End Sub
+
+    ''' <summary>The window of the calling thread, as the program's own classes see it.</summary>
+    Public Function Fe() As FormEmail
+        Return Global.WindowsApplication1.My.MyProject.Forms.FormEmail
+    End Function
+
+    Public Function Login() As LoginForm1
+        Return Global.WindowsApplication1.My.MyProject.Forms.LoginForm1
+    End Function
+
+    ''' <summary>
+    ''' Answers the next message box with the button of that text; the task gives its message.
+    ''' </summary>
+    Public Function Antworte(ByVal knopf As String) As Task(Of String)
+        Return Task.Run(Function() As String
+                            Dim ende As Date = Now.AddSeconds(30)
+                            Do While Now < ende
+                                Dim box As Form = Nothing
+                                Try
+                                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                Catch ex As InvalidOperationException
+                                End Try
+                                If box IsNot Nothing Then
+                                    Dim text As String = ""
+                                    box.Invoke(Sub()
+                                                   For Each feld In box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                       If feld.FieldType Is GetType(String) Then text &= CStr(feld.GetValue(box)) & "|"
+                                                   Next
+                                                   For Each c As Control In box.Controls
+                                                       If TypeOf c Is Button AndAlso c.Text = knopf Then CType(c, Button).PerformClick()
+                                                   Next
+                                               End Sub)
+                                    Return text
+                                End If
+                                Thread.Sleep(100)
+                            Loop
+                            Return Nothing
+                        End Function)
+    End Function
+
+    ''' <summary>
+    ''' Stands in for a helper: takes the first message sent to that port within the time.
+    ''' </summary>
+    Public Function Empfange(ByVal port As Integer) As Task(Of String)
+        Dim listener As New TcpListener(IPAddress.Loopback, port)
+        listener.Start()
+        Return Task.Run(Function() As String
+                            Try
+                                Dim annahme = listener.AcceptTcpClientAsync()
+                                If Not annahme.Wait(15000) Then Return Nothing
+                                Using tc As TcpClient = annahme.Result
+                                    Dim s = tc.GetStream()
+                                    s.ReadTimeout = 1000
+                                    Dim puffer(65535) As Byte
+                                    Dim n As Integer = s.Read(puffer, 0, puffer.Length)
+                                    Return Encoding.UTF8.GetString(puffer, 0, n)
+                                End Using
+                            Finally
+                                listener.Stop()
+                            End Try
+                        End Function)
+    End Function
+
+    Public Function Warte(Of T As Class)(ByVal pruefe As Func(Of T), Optional ByVal sekunden As Integer = 30) As T
+        Dim ende As Date = Now.AddSeconds(sekunden)
+        Do
+            Dim wert As T = Nothing
+            Try
+                wert = pruefe()
+            Catch ex As Exception
+            End Try
+            If wert IsNot Nothing Then Return wert
+            Thread.Sleep(200)
+        Loop While Now < ende
+        Return Nothing
+    End Function
+
+    ''' <summary>The folder beside the program, where it keeps its ini files and helpers.</summary>
+    Public Function ProgrammOrdner() As String
+        Return Path.GetDirectoryName(Application.ExecutablePath)
+    End Function
+
+    Public Sub LoescheInis()
+        For Each ini As String In Directory.GetFiles(ProgrammOrdner(), "webcam_*.ini")
+            File.Delete(ini)
+        Next
+    End Sub
+
+    Public Function NeuerOrdner() As String
+        Dim ordner As String = Path.Combine(Path.GetTempPath(), "ixtest_" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Directory.CreateDirectory(ordner)
+        Return ordner
+    End Function
+End Module
+
+Public Module Werkzeug
+    ''' <summary>Raises the control's Click as a user's click does, also on a window not shown.</summary>
+    Public Sub Klick(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    Public Sub Ereignis(ByVal c As Control, ByVal methode As String)
+        GetType(Control).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    Public Function ZweiStellen(ByVal zahl As Integer) As String
+        Return zahl.ToString("00")
+    End Function
+
+    ''' <summary>A program of Debian's or a stand-in, started for one test and ended with it.</summary>
+    Public Function Starte(ByVal programm As String, ByVal argumente As String, ByVal port As Integer) As Process
+        Dim p As Process = Process.Start(New ProcessStartInfo(programm, argumente) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim ausgabe As New Text.StringBuilder
+        Dim merke As DataReceivedEventHandler = Sub(s, e)
+                                                    SyncLock ausgabe
+                                                        ausgabe.AppendLine(e.Data)
+                                                    End SyncLock
+                                                End Sub
+        AddHandler p.OutputDataReceived, merke
+        AddHandler p.ErrorDataReceived, merke
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
+        Ausgaben(p.Id) = ausgabe
+        Warte(Function()
+                  Using tc As New Net.Sockets.TcpClient("127.0.0.1", port)
+                      Return ""
+                  End Using
+              End Function, 20)
+        Return p
+    End Function
+
+    Public Ausgaben As New Dictionary(Of Integer, Text.StringBuilder)
+
+    Public Function Kamera(ByVal port As Integer) As Process
+        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "camera", "bin", "camera.exe"))
+        Return Starte("mono", """" & exe & """ " & port & " admin geheim", port)
+    End Function
+
+    Public Sub Beende(ByVal p As Process)
+        If Not p.HasExited Then p.Kill()
+        p.WaitForExit(5000)
+    End Sub
+End Module
