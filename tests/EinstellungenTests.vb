@@ -1,0 +1,194 @@
+Public Class EinstellungenTests
+
+    Private Shared Sub EmailFelder(ByVal f As FormEmail)
+        f.emailserver.Text = "127.0.0.1"
+        f.emailport.Text = "2525"
+        f.email_von.Text = "kamera@example.org"
+        f.email_an.Text = "ich@example.org"
+        f.emailanmeldename.Text = "u"
+        f.emailkennwort.Text = "p"
+        f.emailbetreff.Text = "Alarm der Kamera"
+        f.emailinhalt.Text = "Hallo"
+        f.emailbilder.Text = "alle"
+    End Sub
+
+    Private Shared Sub FtpFelder(ByVal f As FormEmail)
+        f.ftpserver.Text = "127.0.0.1"
+        f.ftpport.Text = "2121"
+        f.ftpanmeldename.Text = "u"
+        f.ftpkennwort.Text = "p"
+        f.ftpzielpfad.Text = ""
+        f.ftpbilder.Text = "alle"
+    End Sub
+
+    <Fact>
+    Public Sub GeneralSettingsAreSavedAndLoadedAgain_EmptyFieldIsRefused()
+        LoescheInis()
+        Dim ordner As String = NeuerOrdner()
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   f.TextBox1.Text = "http://127.0.0.1:8099/jpg/image.jpg"
+                   f.TextBox3.Text = ordner
+                   f.TextBox4.Text = ordner
+                   f.Label52.Text = "37"
+                   f.Label53.Text = "3"
+                   f.ComboBox2.Text = "10"
+                   f.ComboBox3.Text = "5"
+                   Klick(f.Button10)
+                   f.TextBox1.Text = ""
+                   f.Label52.Text = ""
+                   f.ComboBox2.Text = "1"
+                   f.counter.Clear()
+                   Using c As New class_erstelle_combobox_seite1
+                       c.loadGE()
+                   End Using
+                   Assert.Equal("http://127.0.0.1:8099/jpg/image.jpg", f.TextBox1.Text)
+                   Assert.Equal("37", f.Label52.Text)
+                   Assert.Equal("10", f.ComboBox2.Text)
+                   Assert.Equal(333, f.Timer1.Interval)
+               End Sub)
+        Assert.True(File.Exists(Path.Combine(ProgrammOrdner(), "webcam_ge.ini")))
+        File.Delete(Path.Combine(ProgrammOrdner(), "webcam_ge.ini"))
+        Dim meldung = Antworte("OK")
+        Ui.Run(Sub()
+                   Fe().TextBox1.Text = ""
+                   Klick(Fe().Button10)
+               End Sub)
+        Assert.Contains("alle Felder", meldung.Result)
+        Assert.False(File.Exists(Path.Combine(ProgrammOrdner(), "webcam_ge.ini")))
+    End Sub
+
+    <Fact>
+    Public Sub TestMailReachesTheSmtpServer()
+        Dim smtp As Process = Starte("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:2525", 2525)
+        Try
+            Dim meldung = Antworte("OK")
+            Ui.Run(Sub()
+                       EmailFelder(Fe())
+                       Klick(Fe().Button1)
+                   End Sub)
+            Assert.Contains("Test-Nachricht wurde gesendet", meldung.Result)
+            Assert.NotNull(Warte(Function() If(Ausgaben(smtp.Id).ToString().Contains("Alarm der Kamera"), "", Nothing), 10))
+        Finally
+            Beende(smtp)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TestFileReachesTheFtpServer()
+        Dim ziel As String = NeuerOrdner()
+        Dim ftp As Process = Starte("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p 2121 -w -u u -P p -d " & ziel, 2121)
+        Try
+            Dim meldung = Antworte("OK")
+            Ui.Run(Sub()
+                       FtpFelder(Fe())
+                       Klick(Fe().Button6)
+                   End Sub)
+            Assert.Contains("Test erfolgreich bestanden", meldung.Result)
+            Assert.True(File.Exists(Path.Combine(ziel, "ixriro_test_ftp.txt")))
+        Finally
+            Beende(ftp)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SavingEmailHandsTheValuesToTheSendingHelper()
+        LoescheInis()
+        Dim empfang = Empfange(9400)
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   EmailFelder(f)
+                   FtpFelder(f)
+                   f.TextBox3.Text = "/tmp/bilder"
+                   f.emailaktiv.Checked = True
+                   f.ftpaktiv.Checked = False
+                   Klick(f.Button2)
+               End Sub)
+        Dim werte As String = empfang.Result
+        Assert.Contains("emailserver=127.0.0.1|", werte)
+        Assert.Contains("emailport=2525|", werte)
+        Assert.Contains("ftpport=2121|", werte)
+        Assert.Contains("TextBox3=/tmp/bilder|emailaktiv=True|ftpaktiv=False|", werte)
+        Assert.True(File.Exists(Path.Combine(ProgrammOrdner(), "webcam_email.ini")))
+    End Sub
+
+    <Fact>
+    Public Sub FtpPathAndServerAreTidied()
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   f.ftpzielpfad.Text = "/bilder\neu\"
+                   Ereignis(f.ftpzielpfad, "OnLostFocus")
+                   Assert.Equal("bilder/neu", f.ftpzielpfad.Text)
+                   f.ftpzielpfad.Text = "\bilder\neu"
+                   Ereignis(f.ftpzielpfad, "OnLostFocus")
+                   Assert.Equal("\bilder\neu", f.ftpzielpfad.Text)
+                   f.ftpserver.Text = "ftp.example.org/"
+                   Ereignis(f.ftpserver, "OnLeave")
+                   Assert.Equal("ftp.example.org", f.ftpserver.Text)
+                   f.ftpzielpfad.Text = ""
+                   Ereignis(f.ftpzielpfad, "OnLostFocus")
+                   Assert.Equal("", f.ftpzielpfad.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IniFilesAreVernamCodedAndReadBack()
+        Using cs As New class_save_read
+            cs.schreibeIniKomplett("webcam_probe.ini", "TextBox1=http://x|Label52=37|")
+            Dim roh As String = File.ReadAllText(Path.Combine(ProgrammOrdner(), "webcam_probe.ini"))
+            Assert.DoesNotContain("TextBox1", roh)
+            Assert.Equal("TextBox1=http://x|Label52=37|", cs.leseIniKomplett("webcam_probe.ini"))
+            Assert.Equal("", cs.leseIniKomplett("webcam_fehlt.ini"))
+        End Using
+        File.Delete(Path.Combine(ProgrammOrdner(), "webcam_probe.ini"))
+    End Sub
+
+    <Fact>
+    Public Sub ProtocolTabShowsTheNewestFile()
+        Dim ordner As String = NeuerOrdner()
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   f.TextBox4.Text = ordner
+                   f.saveGE.save("vorgabe_pfad_protokoll", ordner)
+                   Using p As New class_write_protokoll
+                       p.schreibeProtokoll("Eintrag aus dem Test")
+                   End Using
+                   Klick(f.Button16)
+                   Assert.Contains(f.ListBox4.Items.Cast(Of Object), Function(z) z.ToString().EndsWith("_Eintrag aus dem Test"))
+                   Assert.Contains("webcam_protokoll", f.Label50.Text)
+                   f.TextBox4.Text = ""
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UrlTestOpensTheTestWindow_EmptyUrlIsRefused()
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   f.Timer1.Enabled = False
+                   f.TextBox1.Text = "http://127.0.0.1:8099/jpg/image.jpg"
+                   Klick(f.Button19)
+                   Dim fenster As Form = Application.OpenForms.Cast(Of Form).First(Function(x) x.Text = "Testfenster für IPWebCam")
+                   Assert.Contains(fenster.Controls.Cast(Of Control), Function(c) c.Text = "http://127.0.0.1:8099/jpg/image.jpg")
+                   fenster.Close()
+                   f.TextBox1.Text = ""
+               End Sub)
+        ' Timer1 stays off, so the default address that checkURL writes is never fetched.
+        Dim meldung = Antworte("OK")
+        Ui.Run(Sub() Klick(Fe().Button19))
+        Assert.Contains("erst eine URL", meldung.Result)
+        Ui.Run(Sub()
+                   Assert.False(Fe().Timer1.Enabled)
+                   Fe().TextBox1.Text = ""
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseEndsInTheCodesOwnMessage()
+        Dim meldung = Antworte("OK")
+        Ui.Run(Sub()
+                   Fe().TextBox2.Text = "kaeufer@example.org"
+                   Klick(Fe().Button9)
+               End Sub)
+        Assert.Contains("Verbindung zum Internet", meldung.Result)
+    End Sub
+End Class
