@@ -1,4 +1,3 @@
-Imports System.Threading
 
 Public Class StartTests
 
@@ -16,10 +15,13 @@ Public Class StartTests
         Dim log As String = Path.Combine(ProgrammOrdner(), "ixriro_nursenden.log")
         If File.Exists(log) Then File.Delete(log)
 
+        ' A new window, as at a program start.
+        Ui.Run(Sub()
+                   Global.WindowsApplication1.My.MyProject.Forms.FormEmail = Nothing
+                   Global.WindowsApplication1.My.MyProject.Forms.LoginForm1 = Nothing
+               End Sub)
         Dim app As New Global.WindowsApplication1.My.MyApplication()
-        Dim t As New Thread(Sub() app.Run(New String() {}))
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
+        Dim laeuft As Task = Ui.StarteSchleife(Sub() app.Run(New String() {}))
 
         Dim login As LoginForm1 = Warte(Function() Application.OpenForms.OfType(Of LoginForm1)().FirstOrDefault(Function(f) f.Visible))
         Assert.NotNull(login)
@@ -39,7 +41,7 @@ Public Class StartTests
                          Assert.DoesNotContain(haupt.ListBox2.Items.Cast(Of Object)(), Function(z) z.ToString().StartsWith("f ", StringComparison.OrdinalIgnoreCase))
                          haupt.Button3.PerformClick()
                      End Sub)
-        Assert.True(t.Join(20000))
+        Assert.True(laeuft.Wait(20000))
         Assert.NotNull(Warte(Function() If(HelferLaufen() = 0, "", Nothing), 10))
     End Sub
 

@@ -11,21 +11,10 @@ Imports System.Threading
 ''' </summary>
 Public Module Ui
     Private fenster As Control
+    Private faden As Thread
 
     Public Sub Run(ByVal aktion As Action)
-        If fenster Is Nothing OrElse fenster.IsDisposed Then
-            Dim bereit As New ManualResetEventSlim()
-            Dim t As New Thread(Sub()
-                                    fenster = New Control()
-                                    fenster.CreateControl()
-                                    bereit.Set()
-                                    Application.Run()
-                                End Sub)
-            t.SetApartmentState(ApartmentState.STA)
-            t.IsBackground = True
-            t.Start()
-            bereit.Wait()
-        End If
+        Bereit()
         Dim fehler As Exception = Nothing
         fenster.Invoke(Sub()
                            Try
@@ -36,6 +25,41 @@ Public Module Ui
                        End Sub)
         If fehler IsNot Nothing Then Throw New Exception(fehler.Message, fehler)
     End Sub
+
+    ''' <summary>
+    ''' Runs a message loop of its own (the program's start) on the window thread, without waiting:
+    ''' Mono's window system wants one window thread in a process.
+    ''' </summary>
+    Public Function StarteSchleife(ByVal aktion As Action) As Task
+        Bereit()
+        Dim fertig As New TaskCompletionSource(Of Boolean)
+        fenster.BeginInvoke(Sub()
+                                Try
+                                    aktion()
+                                    fertig.SetResult(True)
+                                Catch ex As Exception
+                                    fertig.SetException(ex)
+                                End Try
+                            End Sub)
+        Return fertig.Task
+    End Function
+
+    Private Sub Bereit()
+        If fenster Is Nothing OrElse fenster.IsDisposed OrElse Not faden.IsAlive Then
+            Dim bereit As New ManualResetEventSlim()
+            faden = New Thread(Sub()
+                                   fenster = New Control()
+                                   fenster.CreateControl()
+                                   bereit.Set()
+                                   Application.Run()
+                               End Sub)
+            faden.SetApartmentState(ApartmentState.STA)
+            faden.IsBackground = True
+            faden.Start()
+            bereit.Wait()
+        End If
+    End Sub
+
 
     ''' <summary>The window of the calling thread, as the program's own classes see it.</summary>
     Public Function Fe() As FormEmail
