@@ -212,9 +212,7 @@ Partial Public Class FormEmail
         Using cs As New class_save_read
             cs.schreibeIniKomplett("webcam_zp_aufz.ini", wert)
         End Using
-        save_ZP_GE()
-        checkZP.Interval = 1000
-        checkZP.Enabled = True
+        aufz_nichtaktiv_Click(sender, e)
     End Sub
 
     Private Sub immeraktiv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles immeraktiv.Click
