@@ -74,17 +74,16 @@ Public Module Ui
     ''' Answers the next message box with the button of that text; the task gives its message.
     ''' </summary>
     Public Function Antworte(ByVal knopf As String) As Task(Of String)
+        Bereit()
         Return Task.Run(Function() As String
                             Dim ende As Date = Now.AddSeconds(30)
                             Do While Now < ende
-                                Dim box As Form = Nothing
-                                Try
-                                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                Catch ex As InvalidOperationException
-                                End Try
-                                If box IsNot Nothing Then
-                                    Dim text As String = ""
-                                    box.Invoke(Sub()
+                                Dim text As String = Nothing
+                                ' Looked up on the window thread, which runs the message box's loop.
+                                fenster.Invoke(Sub()
+                                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                                                   If box Is Nothing Then Return
+                                                   text = ""
                                                    For Each feld In box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                        If feld.FieldType Is GetType(String) Then text &= CStr(feld.GetValue(box)) & "|"
                                                    Next
@@ -92,8 +91,7 @@ Public Module Ui
                                                        If TypeOf c Is Button AndAlso c.Text = knopf Then CType(c, Button).PerformClick()
                                                    Next
                                                End Sub)
-                                    Return text
-                                End If
+                                If text IsNot Nothing Then Return text
                                 Thread.Sleep(100)
                             Loop
                             Return Nothing
