@@ -269,7 +269,8 @@ Partial Public Class FormEmail
             Exit Sub
         End If
 
-        ' Timer1 is paused while sending. If the send throws, it stays disabled.
+        ' Timer1 is paused while sending and then left as it was before. If the send throws, it stays disabled.
+        Dim livebildAn As Boolean = Timer1.Enabled
         Timer1.Enabled = False
 
         Using class_email As New class_sendEmail
@@ -277,7 +278,7 @@ Partial Public Class FormEmail
             class_email.email_senden(True)
         End Using
 
-        Timer1.Enabled = True
+        Timer1.Enabled = livebildAn
     End Sub
 
     ''' <summary>
@@ -410,6 +411,8 @@ Partial Public Class FormEmail
             End Using
             Exit Sub
         End If
+        ' Timer1 is paused while uploading and then left as it was before.
+        Dim livebildAn As Boolean = Timer1.Enabled
         Timer1.Enabled = False
 
         ' The empty test file sits in the working directory and is uploaded as ftpserver & "/" &
@@ -424,7 +427,7 @@ Partial Public Class FormEmail
         End Using
 
 
-        Timer1.Enabled = True
+        Timer1.Enabled = livebildAn
     End Sub
     ''' <summary>
     ''' Backslashes become forward slashes only when the text ends with a backslash, so "a\b\" gives

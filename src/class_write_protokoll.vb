@@ -10,7 +10,7 @@ Public Class class_write_protokoll
             FormEmail.ListBox4.Items.Clear()
             Dim neusteDatei As String = ""
             For Each Datei As IO.FileInfo In (New IO.DirectoryInfo(FormEmail.saveGE.load("vorgabe_pfad_protokoll")).GetFiles("*.txt"))
-                neusteDatei = Datei.FullName
+                If Datei.FullName > neusteDatei Then neusteDatei = Datei.FullName
             Next
             If neusteDatei <> "" Then
                 FormEmail.Label50.Text = neusteDatei.Substring(neusteDatei.LastIndexOf("\") + 1)
@@ -25,12 +25,12 @@ Public Class class_write_protokoll
                 Dim eingabe As String = sr.ReadToEnd()
                 sr.Close()
                 fs.Close()
-                Dim t() As String = eingabe.Split(New Char() {Chr(13)})
+                Dim t() As String = eingabe.Split(New String() {vbCrLf}, StringSplitOptions.None)
                 Dim anfangsei As Integer = t.Length - 1
                 Dim endeBei As Integer = t.Length - 1 - Math.Min(30, t.Length - 1)
                 For i As Integer = anfangsei To endeBei Step -1
-                    If t(i).Length > 1 Then
-                        FormEmail.ListBox4.Items.Add(t(i).Substring(1))
+                    If t(i).Length > 0 Then
+                        FormEmail.ListBox4.Items.Add(t(i))
                     End If
                 Next
             Else

@@ -65,7 +65,10 @@ Public Class EinstellungenTests
             Dim meldung = Antworte("OK")
             Ui.Run(Sub()
                        EmailFelder(Fe())
+                       Fe().Timer1.Enabled = False
                        Klick(Fe().Button1)
+                       ' The live view that was off stays off.
+                       Assert.False(Fe().Timer1.Enabled)
                    End Sub)
             Assert.Contains("Test-Nachricht wurde gesendet", meldung.Result)
             Assert.NotNull(Warte(Function() If(Ausgaben(smtp.Id).ToString().Contains("Alarm der Kamera"), "", Nothing), 10))
@@ -82,7 +85,10 @@ Public Class EinstellungenTests
             Dim meldung = Antworte("OK")
             Ui.Run(Sub()
                        FtpFelder(Fe())
+                       Fe().Timer1.Enabled = False
                        Klick(Fe().Button6)
+                       ' The live view that was off stays off.
+                       Assert.False(Fe().Timer1.Enabled)
                    End Sub)
             Assert.Contains("Test erfolgreich bestanden", meldung.Result)
             Assert.True(File.Exists(Path.Combine(ziel, "ixriro_test_ftp.txt")))
@@ -153,9 +159,14 @@ Public Class EinstellungenTests
                    Using p As New class_write_protokoll
                        p.schreibeProtokoll("Eintrag aus dem Test")
                    End Using
+                   Dim heute As String = Path.GetFileName(Directory.GetFiles(ordner)(0))
+                   ' Older days, written after today's file.
+                   For tag As Integer = 1 To 4
+                       File.WriteAllText(Path.Combine(ordner, "webcam_protokoll2020_01_0" & tag & ".txt"), "alt 1" & vbCrLf & "alt 2" & vbCrLf)
+                   Next
                    Klick(f.Button16)
-                   Assert.Contains(f.ListBox4.Items.Cast(Of Object), Function(z) z.ToString().EndsWith("_Eintrag aus dem Test"))
-                   Assert.Contains("webcam_protokoll", f.Label50.Text)
+                   Assert.Contains(File.ReadAllLines(Path.Combine(ordner, heute))(0), f.ListBox4.Items.Cast(Of String))
+                   Assert.EndsWith(heute, f.Label50.Text)
                    f.TextBox4.Text = ""
                End Sub)
     End Sub
