@@ -126,7 +126,7 @@ Public Class AlarmTests
         Ui.Run(Sub()
                    Dim f = Fe()
                    f.counter.Clear()
-                   f.counter.Add(Now.AddDays(-1).ToString("yyyyMMdd"), "17")
+                   f.counter.Add(Zeitpunkt().AddDays(-1).ToString("yyyyMMdd"), "17")
                    Assert.Equal(1, f.erzeugeCount())
                    Assert.Equal(2, f.erzeugeCount())
                    Assert.Equal(2, f.count)

@@ -26,7 +26,7 @@ Public Class PlanerTests
     Public Sub SavedPlanIsEvaluatedToOnAndOff()
         LoescheInis()
         Dim empfang = Empfange(9400)
-        Dim jetzt As Date = Now
+        Dim jetzt As Date = Zeitpunkt()
         Ui.Run(Sub()
                    Dim f = Fe()
                    NurEmail(f)
@@ -64,7 +64,7 @@ Public Class PlanerTests
 
     <Fact>
     Public Sub WindowsOverMidnightAndFromTheDayBefore()
-        Dim jetzt As Date = Now
+        Dim jetzt As Date = Zeitpunkt()
         Dim h As Integer = jetzt.Hour
         Dim heute As String = Tage(jetzt.DayOfWeek)
         Dim gestern As String = Tage(jetzt.AddDays(-1).DayOfWeek)
@@ -82,8 +82,8 @@ Public Class PlanerTests
                                     End Using
                                     Return f.Label32.Text
                                 End Function
-                   ' Today from this hour until tomorrow 01: now is in its evening part.
-                   If h > 0 Then Assert.Equal("ON", pruefe(heute, ZweiStellen(h), "01"))
+                   ' Today from this hour until midnight (von > bis): now is in its evening part.
+                   If h > 0 Then Assert.Equal("ON", pruefe(heute, ZweiStellen(h), "00"))
                    ' Yesterday 23 until today one hour from now.
                    If h < 22 Then Assert.Equal("ON", pruefe(gestern, "23", ZweiStellen(h + 1)))
                    ' Yesterday 23 until today at this full hour: over.
@@ -151,7 +151,7 @@ Public Class PlanerTests
     Public Sub ExtraRecordingPlanIsShownAndSavedOnItsOwn()
         LoescheInis()
         Environment.CurrentDirectory = ProgrammOrdner()
-        Dim jetzt As Date = Now
+        Dim jetzt As Date = Zeitpunkt()
         Ui.Run(Sub()
                    Dim f = Fe()
                    f.emailaktiv.Checked = False

@@ -30,7 +30,13 @@ Public Class StartTests
                          login.UsernameTextBox.Text = "admin"
                          login.PasswordTextBox.Text = "geheim"
                          login.OK.PerformClick()
+                         ' timer_start hands the sending helper its values 500 ms after start(); the window
+                         ' thread waits here until the helper stand-in listens, so the values reach it.
+                         WarteAufPort(9400)
                      End Sub)
+        ' The helper stand-in starts itself once more, and its first processes, children of this one, end.
+        ' A process that ends while the list is read has no name: it is read once they are gone.
+        Assert.NotNull(Warte(Function() If(Directory.GetDirectories("/proc/self/task").All(Function(t) File.ReadAllText(t & "/children") = ""), "", Nothing)))
         Assert.NotNull(Warte(Function() If(File.Exists(log) AndAlso File.ReadAllText(log).Contains("received"), "", Nothing)))
         Assert.Contains("emailaktiv=False|ftpaktiv=False|", File.ReadAllText(log))
         Assert.Equal(4, HelferLaufen())

@@ -13,18 +13,47 @@ Public Module Ui
     Private fenster As Control
     Private faden As Thread
 
+    ''' <summary>
+    ''' Runs the action on the window thread. A message box that no test answers holds the action:
+    ''' after the limit the test fails and names the open boxes, and the run goes on.
+    ''' </summary>
     Public Sub Run(ByVal aktion As Action)
         Bereit()
         Dim fehler As Exception = Nothing
-        fenster.Invoke(Sub()
-                           Try
-                               aktion()
-                           Catch ex As Exception
-                               fehler = ex
-                           End Try
-                       End Sub)
+        Dim lauf As IAsyncResult = fenster.BeginInvoke(Sub()
+                                                           Try
+                                                               aktion()
+                                                           Catch ex As Exception
+                                                               fehler = ex
+                                                           End Try
+                                                       End Sub)
+        ' Measured by the clock, not by a timed wait, which faketime's clock cuts short.
+        Dim ende As Date = Now.AddMilliseconds(Grenze)
+        Do Until lauf.IsCompleted
+            If Now > ende Then
+                Dim offen As String = ""
+                fenster.Invoke(Sub() offen = String.Join(" / ", Boxen().Select(AddressOf BoxText)))
+                Throw New TimeoutException("Nach " & Grenze \ 1000 & " s noch offen: " & offen)
+            End If
+            Thread.Sleep(10)
+        Loop
         If fehler IsNot Nothing Then Throw New Exception(fehler.Message, fehler)
     End Sub
+
+    Private Const Grenze As Integer = 30000
+
+    ''' <summary>The visible message boxes; only on the window thread.</summary>
+    Private Function Boxen() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+    End Function
+
+    Private Function BoxText(ByVal box As Form) As String
+        Dim text As String = ""
+        For Each feld In box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If feld.FieldType Is GetType(String) Then text &= CStr(feld.GetValue(box)) & "|"
+        Next
+        Return text
+    End Function
 
     ''' <summary>
     ''' Runs a message loop of its own (the program's start) on the window thread, without waiting:
@@ -71,22 +100,22 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Answers the next message box with the button of that text; the task gives its message.
+    ''' Answers the next message box that opens after this call with the button of that text; the
+    ''' task gives its message, or Nothing when none opened within the limit.
     ''' </summary>
     Public Function Antworte(ByVal knopf As String) As Task(Of String)
         Bereit()
+        Dim alte As List(Of Form) = Nothing
+        fenster.Invoke(Sub() alte = Boxen())
         Return Task.Run(Function() As String
-                            Dim ende As Date = Now.AddSeconds(30)
+                            Dim ende As Date = Now.AddMilliseconds(Grenze)
                             Do While Now < ende
                                 Dim text As String = Nothing
                                 ' Looked up on the window thread, which runs the message box's loop.
                                 fenster.Invoke(Sub()
-                                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                                                   Dim box As Form = Boxen().FirstOrDefault(Function(f) Not alte.Contains(f))
                                                    If box Is Nothing Then Return
-                                                   text = ""
-                                                   For Each feld In box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                       If feld.FieldType Is GetType(String) Then text &= CStr(feld.GetValue(box)) & "|"
-                                                   Next
+                                                   text = BoxText(box)
                                                    For Each c As Control In box.Controls
                                                        If TypeOf c Is Button AndAlso c.Text = knopf Then CType(c, Button).PerformClick()
                                                    Next
@@ -163,6 +192,16 @@ Public Module Werkzeug
         GetType(Control).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' Now, and at least five seconds before the next full hour: a test that plans by the hour or the
+    ''' day keeps its hour while it runs.
+    ''' </summary>
+    Public Function Zeitpunkt() As Date
+        Dim rest As Integer = 3600 - (Now.Minute * 60 + Now.Second)
+        If rest <= 5 Then Threading.Thread.Sleep((rest + 1) * 1000)
+        Return Now
+    End Function
+
     Public Function ZweiStellen(ByVal zahl As Integer) As String
         Return zahl.ToString("00")
     End Function
@@ -181,13 +220,17 @@ Public Module Werkzeug
         p.BeginOutputReadLine()
         p.BeginErrorReadLine()
         Ausgaben(p.Id) = ausgabe
+        WarteAufPort(port)
+        Return p
+    End Function
+
+    Public Sub WarteAufPort(ByVal port As Integer)
         Warte(Function()
                   Using tc As New Net.Sockets.TcpClient("127.0.0.1", port)
                       Return ""
                   End Using
               End Function, 20)
-        Return p
-    End Function
+    End Sub
 
     Public Ausgaben As New Dictionary(Of Integer, Text.StringBuilder)
 
