@@ -27,6 +27,8 @@ Public Class Client
         Try
             Tc = New TcpClient(server, port)
             SendServer(wert)
+            ' One connection a message, closed once it is sent.
+            Tc.Close()
 
         Catch ex As SocketException
             'Show the error.

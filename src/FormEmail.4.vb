@@ -31,7 +31,7 @@ Partial Public Class FormEmail
         ' This is enabled even when starting the helpers failed.
         timer_start.Enabled = True
 
-        ' This catch is empty, so a failure here silently skips every later start step.
+        ' A failure here skips every later start step and is shown.
         Try
             PictureBox10.Image = PictureBox9.Image
             zeitBegin = Now
@@ -167,8 +167,7 @@ Partial Public Class FormEmail
                         cschreibe.schreibeBox(listeFormularEmail_zp, grobplaner)
                     End Using
 
-                    Dim df As New IO.FileInfo("webcam_zp_ftp.ini")
-                    If df.Exists = True Then
+                    If checkIniVorhanden("webcam_zp_ftp.ini") = True Then
                         Using zpe_zp As New class_zp()
                             zpe_zp.ladeFTPZP()
                         End Using
@@ -206,7 +205,7 @@ Partial Public Class FormEmail
                 End Using
             End If
         Catch ex As Exception
-
+            MsgBox("f FormEmail start:" & ex.Message)
         End Try
 
 

@@ -418,9 +418,9 @@ Public Class class_archiv
                                 FormEmail.arrayGruppeNode.Remove(strKEY)
                                 Dim tempnode As TreeNode
 
-                                ' Climbs and removes every ancestor left with no other child,
-                                ' stopping at the root.
-                                While Not tempNodeParentDel.FullPath = FormEmail.PfadDir And tempNodeParentDel.Nodes.Count <= 1
+                                ' Climbs and removes every ancestor left with no child once the one
+                                ' below it is gone, stopping at the root.
+                                While Not tempNodeParentDel.FullPath = FormEmail.PfadDir And tempNodeParentDel.Nodes.Count = 0
                                     tempnode = tempNodeParentDel
                                     tempNodeParentDel = tempNodeParentDel.Parent
                                     If FormEmail.arrayGruppeNode.IndexOfKey(tempnode.FullPath) > -1 Then FormEmail.arrayGruppeNode.Remove(tempnode.FullPath)

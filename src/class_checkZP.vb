@@ -3,6 +3,7 @@ Public Class class_checkZP
 
     Private ThisPropertyValue As Integer
     Private disposed As Boolean = False
+    Private Shared icons As New Dictionary(Of Image, Icon)
 
     Public Sub New(ByVal SomeValue As Integer)
         ThisPropertyValue = SomeValue
@@ -57,6 +58,7 @@ Public Class class_checkZP
             '-------------------------email------------------------------------------------------
             Try
                 If FormEmail.listeGrundeinstelungZP.IndexOfKey("emailaktiv") = -1 Then
+                    email_off()
                     Exit Try
                 End If
 
@@ -141,9 +143,15 @@ Public Class class_checkZP
                 FormEmail.anzeige_ListBox2_error("F checZP Email " & ex.Message)
             End Try
 
-            ' Same yesterday-then-today logic as the e-mail block. The FTP window lists and
-            ' Label34 are used instead.
+            ' Same yesterday-then-today logic as the e-mail block. The FTP flag, window lists and
+            ' Label34 are used instead, and the bounds start empty again.
             Try
+                If FormEmail.listeGrundeinstelungZP.IndexOfKey("ftpaktiv") = -1 Then
+                    ftp_off()
+                    Exit Try
+                End If
+                ZP_von = ""
+                ZP_bis = ""
                 If FormEmail.listeFormularFTP_zp.IndexOfKey(vortag_wochentag_string) > -1 Then
                     If FormEmail.listeFormularFTP_zp(vortag_wochentag_string & "_von") > FormEmail.listeFormularFTP_zp(vortag_wochentag_string & "_bis") And 0 <= jetzt.Hour And jetzt.Hour <= FormEmail.listeFormularFTP_zp(vortag_wochentag_string & "_bis") Then
                         If anzeige Then
@@ -184,8 +192,8 @@ Public Class class_checkZP
                         ZP_bis = "2359"
                     End If
 
-                    ' ZP_von and ZP_bis are shared with the e-mail block. Their values are only
-                    ' meaningful when one of the cases above set them in this block.
+                    ' If neither case above set the bounds, they are still empty or left from
+                    ' yesterday's FTP check, and the test fails as in the e-mail block.
                     If ZP_von <= jetzt_ZPvergleich And ZP_bis >= jetzt_ZPvergleich Then
                         ftp_on()
                     Else
@@ -243,13 +251,17 @@ Public Class class_checkZP
 
     ''' <summary>
     ''' Builds an icon from the image's GDI icon handle. Returns Nothing if that fails, and callers
-    ''' assign the result directly.
+    ''' assign the result directly. The handle is never released, so each image gets its icon once
+    ''' and keeps it.
     ''' </summary>
     Function convBMPtoICO(ByVal theBMP As Image, ByVal newSize As Size) As Icon
         Try
-            Dim thumb As New Bitmap(newSize.Width, newSize.Height)
-            thumb = theBMP
-            convBMPtoICO = Icon.FromHandle(thumb.GetHicon)
+            If Not icons.ContainsKey(theBMP) Then
+                Dim thumb As New Bitmap(newSize.Width, newSize.Height)
+                thumb = theBMP
+                icons(theBMP) = Icon.FromHandle(thumb.GetHicon)
+            End If
+            convBMPtoICO = icons(theBMP)
         Catch ex As Exception
             GoTo quit_area
         End Try
@@ -466,16 +478,10 @@ quit_area:
                         If ZP_von <= jetzt_ZPvergleich And ZP_bis >= jetzt_ZPvergleich Then
                             aufz_on()
                             Return True
-                        Else
-                            aufz_off()
-                            Return False
                         End If
-                    Else
-                        ' Unlike the e-mail and FTP checks, the result is returned here without
-                        ' looking at today's window.
-                        aufz_off()
-                        Return False
                     End If
+                    ' As in the e-mail and FTP checks, today's window decides when yesterday's
+                    ' does not cover now.
 
                 Else
                     If anzeige Then

@@ -47,7 +47,9 @@ Public Class class_crypt
             Dim a As Integer, result As String = String.Empty
             Dim b As Integer = Int32.Parse(str.Substring(str.LastIndexOf("\") + 1))
             str = str.Substring(0, str.LastIndexOf("\"))
-            [from] = str.Split("\"c)
+            ' Every coded character is followed by one "\" and may be a "\" itself: it stands at every
+            ' second place.
+            [from] = str.Where(Function(c, i) i Mod 2 = 0).Select(Function(c) c.ToString).ToArray()
 
 
             For Each ch In [from]
@@ -94,7 +96,8 @@ Public Class class_crypt
 
                     'ms (memorystream) now holds the encrypted byte array of the password hence
                     'we will return it as string
-                    Dim encStr As String = Encoding.Default.GetString(ms.ToArray())
+                    ' Base64 keeps every byte of the cipher text, also line breaks, on the one line written.
+                    Dim encStr As String = Convert.ToBase64String(ms.ToArray())
                     If check2 Then
                         sw = New StreamWriter("webcam_ge.ini")
                         sw.WriteLine(encStr)
@@ -114,7 +117,7 @@ Public Class class_crypt
                     'and now we decrypt
                     Dim decrypt = .CreateDecryptor
                     'this memory stream will hold the password
-                    ms = New MemoryStream(Encoding.Default.GetBytes(Wort))
+                    ms = New MemoryStream(Convert.FromBase64String(Wort))
 
                     'the decrypted password will be stored in this stream
                     crm = New CryptoStream(ms, decrypt, CryptoStreamMode.Read)

@@ -8,7 +8,7 @@ Public Class class_ftp_upload_neu
         ftpserver = serverI
         If ftpserver.IndexOf("ftp://") = -1 Then ftpserver = "ftp://" & ftpserver
         If ftpserver.Substring(ftpserver.Length - 1) = "/" Then ftpserver = ftpserver.Substring(0, ftpserver.Length - 1)
-        If portI <> 21 Then ftpserver = ftpserver & ":" & portI
+        If portI <> "21" Then ftpserver = ftpserver & ":" & portI
         If zielpfadI <> "" Then ftpserver = ftpserver & "/" & zielpfadI
         ftpanmeldename = aliasI
         ftpkennwort = kennI
@@ -79,10 +79,7 @@ Public Class class_ftp_upload_neu
         Try
             Dim ini_file As String = "webcam_ftp.ini"
 
-            Dim f As New System.IO.FileInfo(ini_file)
-
-
-            If Not f.Exists Then
+            If Not FormEmail.checkIniVorhanden(ini_file) Then
                 Return False
             End If
 
@@ -128,10 +125,15 @@ Public Class class_ftp_upload_neu
             lb.Clear()
 
             Dim delimstr As String() = wort.Split(New Char() {"|"c})
+            Dim letzter As String = ""
             For Each delim As String In delimstr
-                Dim kompl As String() = delim.Split(New Char() {"="c})
-                If kompl(0) <> "" Then
+                ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
+                Dim kompl As String() = delim.Split(New Char() {"="c}, 2)
+                If kompl.Length = 1 And delim <> "" And letzter <> "" Then
+                    lb(letzter) = lb(letzter) & "|" & delim
+                ElseIf kompl.Length = 2 And kompl(0) <> "" Then
                     lb.Add(kompl(0), kompl(1))
+                    letzter = kompl(0)
                 End If
 
             Next

@@ -5,7 +5,7 @@ Public Class class_zp
 
     Public Sub ladeGEZP()
         Try
-            Dim filename As String = "webcam_zp_allgemein.ini"
+            Dim filename As String = Path.GetDirectoryName(Application.ExecutablePath) & "\webcam_zp_allgemein.ini"
             Dim fiFileTest As New FileInfo(filename)
 
             If fiFileTest.Exists = False Then
@@ -32,7 +32,7 @@ Public Class class_zp
 
     Public Sub ladeEmailZP()
         Try
-            Dim filename As String = "webcam_zp_email.ini"
+            Dim filename As String = Path.GetDirectoryName(Application.ExecutablePath) & "\webcam_zp_email.ini"
             Dim fiFileTest As New FileInfo(filename)
 
             If fiFileTest.Exists = False Then
@@ -56,7 +56,7 @@ Public Class class_zp
 
     Public Sub ladeFTPZP()
         Try
-            Dim filename As String = "webcam_zp_ftp.ini"
+            Dim filename As String = Path.GetDirectoryName(Application.ExecutablePath) & "\webcam_zp_ftp.ini"
             Dim fiFileTest As New FileInfo(filename)
 
             If fiFileTest.Exists = False Then
@@ -79,7 +79,7 @@ Public Class class_zp
 
     Public Sub ladeAufzZP()
         Try
-            Dim filename As String = "webcam_zp_aufz.ini"
+            Dim filename As String = Path.GetDirectoryName(Application.ExecutablePath) & "\webcam_zp_aufz.ini"
             Dim fiFileTest As New FileInfo(filename)
 
             If fiFileTest.Exists = False Then
@@ -113,7 +113,7 @@ Public Class class_zp
             lb.Clear()
             parts = wort.Split("|")
             For Each p As String In parts
-                part = p.Split("=")
+                part = p.Split(New Char() {"="c}, 2)
                 If part(0) <> "" Then
                     lb.Add(part(0), part(1))
                 End If

@@ -228,10 +228,15 @@ Public Class class_schreibe_combobox
             lb.Clear()
             Dim strings As String() = wort.Split(New Char() {"|"c})
             Dim part As String
+            Dim letzter As String = ""
             For Each part In strings
-                Dim timeParts As String() = part.Split(New Char() {"="c})
-                If timeParts(0) <> "" Then
+                ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
+                Dim timeParts As String() = part.Split(New Char() {"="c}, 2)
+                If timeParts.Length = 1 And part <> "" And letzter <> "" Then
+                    lb(letzter) = lb(letzter) & "|" & part
+                ElseIf timeParts.Length = 2 And timeParts(0) <> "" Then
                     lb.Add(timeParts(0), timeParts(1))
+                    letzter = timeParts(0)
                 End If
             Next
 
@@ -403,7 +408,10 @@ Public Class class_sendEmail
                 End If
 
             Catch ex As Exception
-
+                FormEmail.anzeige_ListBox2_error("F c_email email_senden " & ex.Message)
+                If test = True Then
+                    MsgBox(ex.Message)
+                End If
             End Try
 
         End Using
@@ -435,9 +443,7 @@ Public Class class_sendEmail
 
             Dim strPfadEmail = "webcam_email.ini"
 
-            Dim file As New System.IO.FileInfo(strPfadEmail)
-
-            If file.Exists = False Then
+            If FormEmail.checkIniVorhanden(strPfadEmail) = False Then
                 Return False
             End If
 
@@ -473,11 +479,16 @@ Public Class class_sendEmail
             lb.Clear()
             Dim strings As String() = wort.Split(New Char() {"|"c})
             Dim part As String
+            Dim letzter As String = ""
             For Each part In strings
-                Dim timeParts As String() = part.Split(New Char() {"="c})
+                ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
+                Dim timeParts As String() = part.Split(New Char() {"="c}, 2)
                 ' combobox und listbox wert einsetzen
-                If timeParts(0) <> "" Then
+                If timeParts.Length = 1 And part <> "" And letzter <> "" Then
+                    lb(letzter) = lb(letzter) & "|" & part
+                ElseIf timeParts.Length = 2 And timeParts(0) <> "" Then
                     lb.Add(timeParts(0), timeParts(1))
+                    letzter = timeParts(0)
                 End If
             Next
 
@@ -519,6 +530,7 @@ Public Class class_sendEmail
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposed Then
             If disposing Then
+                If oSMTP IsNot Nothing Then oSMTP.Dispose()
             End If
 
             MyBase.Finalize()

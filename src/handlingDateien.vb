@@ -38,9 +38,11 @@ Public Class class_livebild
         Catch ex As Exception
             Exit Sub
         End Try
+        Dim fullsizeImage As Bitmap = Nothing
+        Dim fullsizeImage2 As Bitmap = Nothing
         Try
-            Dim fullsizeImage As New Bitmap(imLiv1)
-            Dim fullsizeImage2 As New Bitmap(imLiv2)
+            fullsizeImage = New Bitmap(imLiv1)
+            fullsizeImage2 = New Bitmap(imLiv2)
             Dim x, y As Integer
             Dim werte, maxCount As Integer
             Dim farbe As Drawing.Color
@@ -55,7 +57,7 @@ Public Class class_livebild
             maxCount = Math.Round(Math.Abs(200 - (mF.saveGE.load("vorgabe_alarm_empfindlichkeit") * 1.5)))
 
             ' The loop uses the first frame's size. If the second frame is smaller, GetPixel
-            ' throws and the empty Catch ends the comparison without a message.
+            ' throws and the Catch ends the comparison with an error line.
             For x = 0 To imLiv1.Width - 1
                 For y = 0 To imLiv1.Height - 1
                     farbe = fullsizeImage.GetPixel(x, y)
@@ -102,6 +104,12 @@ Public Class class_livebild
             Next
 
         Catch ex As Exception
+            ' An alarm that did not go out holds off no further comparison.
+            mF.Timer2.Enabled = False
+            mF.anzeige_ListBox2_error("f livebild vergleichePixel " & ex.Message)
+        Finally
+            If fullsizeImage IsNot Nothing Then fullsizeImage.Dispose()
+            If fullsizeImage2 IsNot Nothing Then fullsizeImage2.Dispose()
         End Try
 
     End Sub
@@ -129,21 +137,28 @@ Public Class class_livebild
                     End If
                     myByteArray = wc.DownloadData(FormEmail.TextBox1.Text)
 
-                    FormEmail.myIm1 = BytesToImage(myByteArray)
+                    Dim roh As Image = BytesToImage(myByteArray)
+                    Dim alt As Image = FormEmail.myIm1
 
                     FormEmail.bildAktuell = 1
                     ' Both frames are scaled to PictureBox4's size, so the compared frames have
                     ' equal dimensions as long as the box is not resized between calls.
-                    FormEmail.myIm1 = ShowMyImage(FormEmail.PictureBox4, FormEmail.myIm1)
+                    FormEmail.myIm1 = ShowMyImage(FormEmail.PictureBox4, roh)
+                    ' The decoded picture and the frame this one replaces are no longer needed.
+                    roh.Dispose()
+                    If alt IsNot Nothing Then alt.Dispose()
                 Else
                     If FormEmail.camera_ln <> "" And FormEmail.camera_lp <> "" Then
                         wc.Credentials = New Net.NetworkCredential(FormEmail.camera_ln, FormEmail.camera_lp)
                     End If
                     myByteArray = wc.DownloadData(FormEmail.TextBox1.Text)
 
-                    FormEmail.myIm2 = BytesToImage(myByteArray)
+                    Dim roh As Image = BytesToImage(myByteArray)
+                    Dim alt As Image = FormEmail.myIm2
                     FormEmail.bildAktuell = 2
-                    FormEmail.myIm2 = ShowMyImage(FormEmail.PictureBox4, FormEmail.myIm2)
+                    FormEmail.myIm2 = ShowMyImage(FormEmail.PictureBox4, roh)
+                    roh.Dispose()
+                    If alt IsNot Nothing Then alt.Dispose()
                 End If
                 wc.Dispose()
             Finally

@@ -87,10 +87,13 @@ Public Class AlarmTests
                        f.Timer2.Enabled = False
                        f.myIm1 = weiss
                        f.bildAktuell = 1
+                       Dim vorher As Image = f.myIm2
                        Using lb As New class_livebild(f)
                            Assert.True(lb.UP_tick1())
                        End Using
                        Assert.Equal(zeilen + 2, f.ListBox5.Items.Count)
+                       ' The frame it replaced is released.
+                       Assert.Throws(Of ArgumentException)(Function() vorher.Width)
                        f.Timer2.Enabled = False
                        f.Aufz_aktiv = False
                    End Sub)

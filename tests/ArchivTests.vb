@@ -91,6 +91,26 @@ Public Class ArchivTests
     End Sub
 
     <Fact>
+    Public Sub DeletingAFoldersOnlySubfolderKeepsTheFoldersBeside()
+        Dim ordner As String = Archiv()
+        Directory.CreateDirectory(Path.Combine(ordner, Tag, "a120500_00002", "teil"))
+        Dim frage = Antworte("Yes")
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   Knoten(f, ordner, Tag).Expand()
+                   Knoten(f, ordner, Tag, "a120500_00002").Expand()
+                   Knoten(f, ordner, Tag, "a120500_00002", "teil").Checked = True
+                   Klick(f.Button_loeschen)
+                   ' The emptied series leaves the tree; its day stays with the other series.
+                   Assert.False(f.arrayGruppeNode.ContainsKey(ordner & "\" & Tag & "\a120500_00002"))
+                   Assert.True(f.arrayGruppeNode.ContainsKey(ordner & "\" & Tag))
+                   Assert.Equal({"a120000_00001"}, Knoten(f, ordner, Tag).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+               End Sub)
+        Assert.Contains("wirklich löschen", frage.Result)
+        Assert.False(Directory.Exists(Path.Combine(ordner, Tag, "a120500_00002", "teil")))
+    End Sub
+
+    <Fact>
     Public Sub UncheckAllClearsEveryCheck()
         Dim ordner As String = Archiv()
         Directory.CreateDirectory(Path.Combine(ordner, Tag, "a120500_00002"))
@@ -131,5 +151,14 @@ Public Class ArchivTests
                    f.Timer1.Enabled = False
                End Sub)
         Assert.Equal(ordner & "\" & Tag & "\a120000_00001", empfang.Result)
+        ' At the next start the tree opens down to what was seen.
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   f.arrayGruppeNode.Clear()
+                   Using a As New class_archiv
+                       a.start()
+                   End Using
+                   Assert.True(Knoten(f, ordner, Tag, "a120000_00001").IsExpanded)
+               End Sub)
     End Sub
 End Class

@@ -27,7 +27,7 @@ Public Class EinstellungenTests
         Dim ordner As String = NeuerOrdner()
         Ui.Run(Sub()
                    Dim f = Fe()
-                   f.TextBox1.Text = "http://127.0.0.1:8099/jpg/image.jpg"
+                   f.TextBox1.Text = "http://127.0.0.1:8099/jpg/image.jpg?aufl=640"
                    f.TextBox3.Text = ordner
                    f.TextBox4.Text = ordner
                    f.Label52.Text = "37"
@@ -42,7 +42,7 @@ Public Class EinstellungenTests
                    Using c As New class_erstelle_combobox_seite1
                        c.loadGE()
                    End Using
-                   Assert.Equal("http://127.0.0.1:8099/jpg/image.jpg", f.TextBox1.Text)
+                   Assert.Equal("http://127.0.0.1:8099/jpg/image.jpg?aufl=640", f.TextBox1.Text)
                    Assert.Equal("37", f.Label52.Text)
                    Assert.Equal("10", f.ComboBox2.Text)
                    Assert.Equal(333, f.Timer1.Interval)
@@ -75,6 +75,14 @@ Public Class EinstellungenTests
         Finally
             Beende(smtp)
         End Try
+        ' No server on the port: the user is told that the mail did not go out.
+        Dim fehler = Antworte("OK")
+        Ui.Run(Sub()
+                   Fe().emailport.Text = "2526"
+                   Klick(Fe().Button1)
+               End Sub)
+        Assert.NotNull(fehler.Result)
+        Assert.DoesNotContain("gesendet", fehler.Result)
     End Sub
 
     <Fact>
@@ -92,6 +100,14 @@ Public Class EinstellungenTests
                    End Sub)
             Assert.Contains("Test erfolgreich bestanden", meldung.Result)
             Assert.True(File.Exists(Path.Combine(ziel, "ixriro_test_ftp.txt")))
+            ' A port that is no number is reported, not thrown.
+            Dim fehler = Antworte("OK")
+            Ui.Run(Sub()
+                       Fe().ftpport.Text = "abc"
+                       Klick(Fe().Button6)
+                   End Sub)
+            Assert.NotNull(fehler.Result)
+            Assert.DoesNotContain("bestanden", fehler.Result)
         Finally
             Beende(ftp)
         End Try
@@ -108,6 +124,7 @@ Public Class EinstellungenTests
                    f.TextBox3.Text = "/tmp/bilder"
                    f.emailaktiv.Checked = True
                    f.ftpaktiv.Checked = False
+                   f.emailkennwort.Text = "ge=heim|1"
                    Klick(f.Button2)
                End Sub)
         Dim werte As String = empfang.Result
@@ -116,6 +133,35 @@ Public Class EinstellungenTests
         Assert.Contains("ftpport=2121|", werte)
         Assert.Contains("TextBox3=/tmp/bilder|emailaktiv=True|ftpaktiv=False|", werte)
         Assert.True(File.Exists(Path.Combine(ProgrammOrdner(), "webcam_email.ini")))
+        ' Loaded again from beside the program, with the program started in another folder.
+        Environment.CurrentDirectory = NeuerOrdner()
+        Ui.Run(Sub()
+                   Fe().emailkennwort.Text = ""
+                   Using c As New class_sendEmail
+                       Assert.True(c.ladeEmail())
+                   End Using
+                   Assert.Equal("ge=heim|1", Fe().emailkennwort.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavedFtpSettingsAreLoadedWhole()
+        LoescheInis()
+        Dim empfang = Empfange(9400)
+        Ui.Run(Sub()
+                   FtpFelder(Fe())
+                   Fe().ftpkennwort.Text = "p=1|2"
+                   Klick(Fe().Button5)
+               End Sub)
+        Assert.Contains("ftpkennwort=p=1|2|", empfang.Result)
+        Environment.CurrentDirectory = NeuerOrdner()
+        Ui.Run(Sub()
+                   Fe().ftpkennwort.Text = ""
+                   Using c As New class_ftp_upload_neu
+                       Assert.True(c.ladeFTP())
+                   End Using
+                   Assert.Equal("p=1|2", Fe().ftpkennwort.Text)
+               End Sub)
     End Sub
 
     <Fact>
@@ -147,6 +193,18 @@ Public Class EinstellungenTests
             Assert.Equal("", cs.leseIniKomplett("webcam_fehlt.ini"))
         End Using
         File.Delete(Path.Combine(ProgrammOrdner(), "webcam_probe.ini"))
+    End Sub
+
+    <Fact>
+    Public Sub CodedValuesComeBackWhole()
+        Ui.Run(Sub()
+                   Using c As New class_crypt
+                       ' Key 1 codes "]" as "\", the separator.
+                       Assert.Equal("x]y", c.Decrypt("y\\\x\1"))
+                       Dim geheim As String = c.crypt_decrypt2("crypt", "Kennwort 1", False)
+                       Assert.Equal("Kennwort 1", c.crypt_decrypt2("decrypt", geheim, False))
+                   End Using
+               End Sub)
     End Sub
 
     <Fact>

@@ -94,6 +94,38 @@ Public Class PlanerTests
     End Sub
 
     <Fact>
+    Public Sub FtpFollowsItsOwnFlagAndWindow()
+        Dim jetzt As Date = Zeitpunkt()
+        Dim h As Integer = jetzt.Hour
+        Dim heute As String = Tage(jetzt.DayOfWeek)
+        Ui.Run(Sub()
+                   Dim f = Fe()
+                   ' E-mail is planned for this hour, FTP as given.
+                   Dim pruefe = Function(ftpAktiv As Boolean, von As String, bis As String) As String
+                                    f.listeGrundeinstelungZP.Clear()
+                                    f.listeGrundeinstelungZP.Add("emailaktiv", True)
+                                    If ftpAktiv Then f.listeGrundeinstelungZP.Add("ftpaktiv", True)
+                                    For Each plan In {New With {.Liste = f.listeFormularEmail_zp, .Von = ZweiStellen(h), .Bis = ZweiStellen(h + 1)},
+                                                      New With {.Liste = f.listeFormularFTP_zp, .Von = von, .Bis = bis}}
+                                        plan.Liste.Clear()
+                                        plan.Liste.Add(heute, True)
+                                        plan.Liste.Add(heute & "_von", plan.Von)
+                                        plan.Liste.Add(heute & "_bis", plan.Bis)
+                                    Next
+                                    Using cc As New class_checkZP(3)
+                                        cc.checkZeit()
+                                    End Using
+                                    Return f.Label34.Text
+                                End Function
+                   Assert.Equal("ON", pruefe(True, ZweiStellen(h), ZweiStellen(h + 1)))
+                   ' Switched off in the settings: off inside its window too.
+                   Assert.Equal("OFF", pruefe(False, ZweiStellen(h), ZweiStellen(h + 1)))
+                   ' From the next hour over midnight: not yet, though e-mail's window covers now.
+                   If h < 23 Then Assert.Equal("OFF", pruefe(True, ZweiStellen(h + 1), "00"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PlannerOptionsThatDoNotFitTheChannelsAreRefused()
         Dim faelle = {New With {.Liste = {"einzelplanung"}, .Text = "aktivieren Sie eMail oder/und FTP"},
                       New With {.Liste = {"emailaktiv", "ftpaktiv", "einzelplanung"}, .Text = "nur bei eMail ODER FTP"},
@@ -144,6 +176,12 @@ Public Class PlanerTests
                    Assert.True(f.Aufz_aktiv)
                    Assert.Equal("aufz_on", f.ListBox1.Items(f.ListBox1.Items.Count - 1))
                    Assert.Same(f.PictureBox9.Image, f.PictureBox10.Image)
+                   ' The window's icon for a state is made once and used again.
+                   Dim symbol As Icon = f.Icon
+                   Using cc As New class_checkZP(3)
+                       cc.aufz_on()
+                   End Using
+                   Assert.Same(symbol, f.Icon)
                End Sub)
     End Sub
 
@@ -163,6 +201,14 @@ Public Class PlanerTests
                    Plane(f, jetzt, ZweiStellen(jetzt.Hour), ZweiStellen(jetzt.Hour + 1))
                    Klick(f.Button11)
                    Assert.True(f.listeFormular_aufz_zp.ContainsKey(Tage(jetzt.DayOfWeek)))
+                   Using cc As New class_checkZP(3)
+                       Assert.True(cc.checkZeit_aufz())
+                   End Using
+                   ' A daytime window yesterday leaves today's window to decide.
+                   Dim gestern As String = Tage(jetzt.AddDays(-1).DayOfWeek)
+                   f.listeFormular_aufz_zp.Add(gestern, True)
+                   f.listeFormular_aufz_zp.Add(gestern & "_von", "08")
+                   f.listeFormular_aufz_zp.Add(gestern & "_bis", "12")
                    Using cc As New class_checkZP(3)
                        Assert.True(cc.checkZeit_aufz())
                    End Using

@@ -8,10 +8,33 @@ Public Class StartTests
 
     <Fact>
     Public Sub LoginStartsProgramAndHelpers_BeendenEndsThem()
+        LoescheInis()
+        StarteUndBeende(Nothing,
+                        Sub(haupt)
+                            Assert.True(haupt.checkStart)
+                            Assert.Equal("admin", haupt.camera_ln)
+                            Assert.DoesNotContain(haupt.ListBox2.Items.Cast(Of Object)(), Function(z) z.ToString().StartsWith("f ", StringComparison.OrdinalIgnoreCase))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AStartStepThatFailsIsShown()
+        LoescheInis()
+        Dim meldung = Antworte("OK")
+        ' A picture folder that is gone: the folder watcher refuses it.
+        StarteUndBeende(Sub(haupt) haupt.TextBox3.Text = Path.Combine(NeuerOrdner(), "weg"),
+                        Sub(haupt) Assert.True(haupt.checkStart))
+        Assert.Contains("f FormEmail start:", meldung.Result)
+    End Sub
+
+    ''' <summary>
+    ''' A program start with the login as the user does it, after vorher (if given) set up the window;
+    ''' pruefe looks at the running window, then "Programm beenden" ends the program and its helpers.
+    ''' </summary>
+    Private Shared Sub StarteUndBeende(ByVal vorher As Action(Of FormEmail), ByVal pruefe As Action(Of FormEmail))
         Using cp As New class_portsUndAnwendungen
             cp.killPozesse()
         End Using
-        LoescheInis()
         Dim log As String = Path.Combine(ProgrammOrdner(), "ixriro_nursenden.log")
         If File.Exists(log) Then File.Delete(log)
 
@@ -29,6 +52,7 @@ Public Class StartTests
         login.Invoke(Sub()
                          login.UsernameTextBox.Text = "admin"
                          login.PasswordTextBox.Text = "geheim"
+                         If vorher IsNot Nothing Then vorher(haupt)
                          login.OK.PerformClick()
                          ' timer_start hands the sending helper its values 500 ms after start(); the window
                          ' thread waits here until the helper stand-in listens, so the values reach it.
@@ -41,11 +65,9 @@ Public Class StartTests
         Assert.Contains("emailaktiv=False|ftpaktiv=False|", File.ReadAllText(log))
         Assert.Equal(4, HelferLaufen())
         haupt.Invoke(Sub()
-                         Assert.True(haupt.checkStart)
                          Assert.False(login.Visible)
-                         Assert.Equal("admin", haupt.camera_ln)
-                         Assert.DoesNotContain(haupt.ListBox2.Items.Cast(Of Object)(), Function(z) z.ToString().StartsWith("f ", StringComparison.OrdinalIgnoreCase))
-                         haupt.Button3.PerformClick()
+                         pruefe(haupt)
+                         Klick(haupt.Button3)
                      End Sub)
         Assert.True(laeuft.Wait(20000))
         Assert.NotNull(Warte(Function() If(HelferLaufen() = 0, "", Nothing), 10))

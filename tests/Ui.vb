@@ -80,7 +80,11 @@ Public Module Ui
                                    fenster = New Control()
                                    fenster.CreateControl()
                                    bereit.Set()
-                                   Application.Run()
+                                   ' A program's end quits this loop too (Mono sends the quit to the first window
+                                   ' thread): it runs again, so that one thread with working timers stays.
+                                   Do
+                                       Application.Run()
+                                   Loop
                                End Sub)
             faden.SetApartmentState(ApartmentState.STA)
             faden.IsBackground = True
@@ -128,7 +132,8 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Stands in for a helper: takes the first message sent to that port within the time.
+    ''' Stands in for a helper: takes the first message sent to that port within the time, up to the
+    ''' end of its connection.
     ''' </summary>
     Public Function Empfange(ByVal port As Integer) As Task(Of String)
         Dim listener As New TcpListener(IPAddress.Loopback, port)
@@ -141,8 +146,13 @@ Public Module Ui
                                     Dim s = tc.GetStream()
                                     s.ReadTimeout = 1000
                                     Dim puffer(65535) As Byte
-                                    Dim n As Integer = s.Read(puffer, 0, puffer.Length)
-                                    Return Encoding.UTF8.GetString(puffer, 0, n)
+                                    Dim daten As New MemoryStream
+                                    Dim n As Integer
+                                    Do
+                                        n = s.Read(puffer, 0, puffer.Length)
+                                        daten.Write(puffer, 0, n)
+                                    Loop While n > 0
+                                    Return Encoding.UTF8.GetString(daten.ToArray())
                                 End Using
                             Finally
                                 listener.Stop()

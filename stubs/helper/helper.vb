@@ -66,7 +66,7 @@ Module Helper
         Loop
     End Sub
 
-    ' The sender writes one string and keeps the connection open, so reading stops at a pause too.
+    ' The sender writes one string and closes the connection; reading also stops at a pause.
     Private Function lese(ByVal tc As TcpClient) As String
         Dim s As NetworkStream = tc.GetStream()
         Dim puffer(4095) As Byte
