@@ -1,18 +1,18 @@
 Public Class class_erstelle_combobox_seite1
     Implements IDisposable
     Private bs As BindingSource
-    Private loc1 As New List(Of c1)
+    Private tabSeiten As New List(Of class_tabSeite)
 
     Public Sub erstelleBox()
         Dim ii As Integer = 0
         For ii = 0 To FormEmail.TabControl1.TabCount - 1
-            loc1.Add(New c1(FormEmail.TabControl1.TabPages(ii).Text, ii))
+            tabSeiten.Add(New class_tabSeite(FormEmail.TabControl1.TabPages(ii).Text, ii))
         Next
 
-        bs = New BindingSource(loc1, Nothing)
+        bs = New BindingSource(tabSeiten, Nothing)
         FormEmail.ComboBox1.DataSource = bs
-        FormEmail.ComboBox1.DisplayMember = "pv1"
-        FormEmail.ComboBox1.ValueMember = "pv2"
+        FormEmail.ComboBox1.DisplayMember = "Text"
+        FormEmail.ComboBox1.ValueMember = "Index"
     End Sub
     Public Sub zoGE(ByVal ProtokollSchreiben As Boolean)
         Dim pp As New class_write_protokoll
