@@ -88,7 +88,7 @@ Partial Public Class FormEmail
     ''' Returns Object, so .checked and .text on the result are bound late. An unknown name gives
     ''' Nothing, and the member access then throws.
     ''' </summary>
-    Private Function g(ByVal iName As String)
+    Private Function planerFeld(ByVal iName As String)
         Return grobplaner.Controls.Item(iName)
     End Function
 
@@ -104,31 +104,31 @@ Partial Public Class FormEmail
         ' because SortedList.Add throws on a key that is already present.
         sListe.Clear()
 
-        If g("mo").checked = True Then
+        If planerFeld("mo").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "mo")
         End If
 
-        If g("di").checked = True Then
+        If planerFeld("di").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "di")
         End If
 
-        If g("mi").checked = True Then
+        If planerFeld("mi").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "mi")
         End If
 
-        If g("d").checked = True Then
+        If planerFeld("d").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "d")
         End If
 
-        If g("fr").checked = True Then
+        If planerFeld("fr").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "fr")
         End If
 
-        If g("sa").checked = True Then
+        If planerFeld("sa").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "sa")
         End If
 
-        If g("so").checked = True Then
+        If planerFeld("so").checked = True Then
             counter = speicher_grobplaner(sListe, counter, "so")
         End If
 
@@ -151,10 +151,10 @@ Partial Public Class FormEmail
         counter(0) += 1
         ' A checked day with only one of the two times is counted but not stored, so
         ' checkZeitPlaner returns False.
-        If g(wt & "_von").text <> "" And g(wt & "_bis").text <> "" Then
+        If planerFeld(wt & "_von").text <> "" And planerFeld(wt & "_bis").text <> "" Then
             sListe.Add(wt, True)
-            sListe.Add(wt & "_von", g(wt & "_von").text)
-            sListe.Add(wt & "_bis", g(wt & "_bis").text)
+            sListe.Add(wt & "_von", planerFeld(wt & "_von").text)
+            sListe.Add(wt & "_bis", planerFeld(wt & "_bis").text)
             counter(1) += 1
         End If
         Return counter
@@ -368,49 +368,49 @@ Partial Public Class FormEmail
     End Sub
 
     Private Sub save_ZP_GE()
-        Dim iniDs2 As String = ""
+        Dim iniText As String = ""
         If emailaktiv.Checked = True Then
-            iniDs2 += "emailaktiv=true|"
+            iniText += "emailaktiv=true|"
         End If
         If ftpaktiv.Checked = True Then
-            iniDs2 += "ftpaktiv=true|"
+            iniText += "ftpaktiv=true|"
         End If
 
         If nichtaktiv.Checked = True Then
-            iniDs2 += "nichtaktiv=true|"
+            iniText += "nichtaktiv=true|"
         End If
         If immeraktiv.Checked = True Then
-            iniDs2 += "immeraktiv=true|"
+            iniText += "immeraktiv=true|"
         End If
         If extraplanen.Checked = True Then
-            iniDs2 += "extraplanen=true|"
+            iniText += "extraplanen=true|"
         End If
         If gleichplanen.Checked = True Then
-            iniDs2 += "gleichplanen=true|"
+            iniText += "gleichplanen=true|"
         End If
         If einzelplanung.Checked = True Then
-            iniDs2 += "einzelplanung=true|"
+            iniText += "einzelplanung=true|"
         End If
 
         If aufz_nichtaktiv.Checked = True Then
-            iniDs2 += "aufz_nichtaktiv=true|"
+            iniText += "aufz_nichtaktiv=true|"
         End If
         If aufz_immeraktiv.Checked = True Then
-            iniDs2 += "aufz_immeraktiv=true|"
+            iniText += "aufz_immeraktiv=true|"
         End If
         If aufz_extraplanen.Checked = True Then
-            iniDs2 += "aufz_extraplanen=true|"
+            iniText += "aufz_extraplanen=true|"
         End If
 
         If aufz_wieplanen.Checked = True Then
-            iniDs2 += "aufz_wieplanen=true|"
-            iniDs2 += "aufz_wieplanentext=" & aufz_wieplanen.Text & "|"
+            iniText += "aufz_wieplanen=true|"
+            iniText += "aufz_wieplanentext=" & aufz_wieplanen.Text & "|"
         End If
         Using classzp As New class_zp
-            classzp.schreibeListe(listeGrundeinstelungZP, iniDs2, "save_ZP_GE")
+            classzp.schreibeListe(listeGrundeinstelungZP, iniText, "save_ZP_GE")
         End Using
         Using classSpeichern As New class_save_read
-            classSpeichern.schreibeIniKomplett("webcam_zp_allgemein.ini", iniDs2)
+            classSpeichern.schreibeIniKomplett("webcam_zp_allgemein.ini", iniText)
         End Using
     End Sub
 
@@ -487,8 +487,8 @@ Partial Public Class FormEmail
         sListe.Clear()
 
         Dim sListeString As String
-        Using classFTPRead2 As New class_save_read
-            sListeString = classFTPRead2.leseIniKomplett(NameIni)
+        Using classLesen As New class_save_read
+            sListeString = classLesen.leseIniKomplett(NameIni)
         End Using
 
         Using classInputComboBox As New class_schreibe_combobox
@@ -509,7 +509,7 @@ Partial Public Class FormEmail
             Return False
         End If
 
-        Dim iniDs2 As String = ""
+        Dim iniText As String = ""
 
         If fuelleListe = True Then
 
@@ -521,14 +521,14 @@ Partial Public Class FormEmail
             For Each an In sListe.Keys
                 ' Entries are written in the key order of the SortedList as key=value|. For
                 ' example, a checked Tuesday gives di=True|di_bis=...|di_von=...|.
-                iniDs2 += an & "=" & sListe.Item(an) & "|"
+                iniText += an & "=" & sListe.Item(an) & "|"
             Next an
         Else
             sListe.Clear()
         End If
 
-        Using classInputComboBox As New class_save_read
-            classInputComboBox.schreibeIniKomplett(NameIni, iniDs2)
+        Using classSpeichern As New class_save_read
+            classSpeichern.schreibeIniKomplett(NameIni, iniText)
         End Using
         Return True
     End Function
@@ -539,7 +539,7 @@ Partial Public Class FormEmail
     ''' leereAlleFelder_grobplaner, and then checks the day box again.
     ''' </summary>
     Private Sub mo_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mo_von.TextChanged
-        g("mo").checked = True
+        planerFeld("mo").checked = True
     End Sub
 
     ''' <summary>
@@ -547,27 +547,27 @@ Partial Public Class FormEmail
     ''' unlike the TextChanged handlers of the other days.
     ''' </summary>
     Private Sub di_von_TextUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles di_von.TextUpdate
-        g("di").checked = True
+        planerFeld("di").checked = True
     End Sub
 
     Private Sub mi_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mi_von.TextChanged
-        g("mi").checked = True
+        planerFeld("mi").checked = True
     End Sub
 
     Private Sub d_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles d_von.TextChanged
-        g("d").checked = True
+        planerFeld("d").checked = True
     End Sub
 
     Private Sub fr_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fr_von.TextChanged
-        g("fr").checked = True
+        planerFeld("fr").checked = True
     End Sub
 
     Private Sub sa_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sa_von.TextChanged
-        g("sa").checked = True
+        planerFeld("sa").checked = True
     End Sub
 
     Private Sub so_von_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles so_von.TextChanged
-        g("so").checked = True
+        planerFeld("so").checked = True
     End Sub
 
 
@@ -710,11 +710,11 @@ Partial Public Class FormEmail
         If CInt(Label53.Text) > 0 Then
             VBilder = CInt(1000 / Math.Max(1, CInt(Label53.Text)))
         End If
-        Using classzp As New class_erstelle_combobox_seite1
-            If classzp.checkGEFelder(True) = False Then
+        Using classGE As New class_erstelle_combobox_seite1
+            If classGE.checkGEFelder(True) = False Then
                 Return
             End If
-            classzp.saveGE()
+            classGE.saveGE()
         End Using
 
         If RadioButton2.Checked = True Then

@@ -6,21 +6,21 @@ Public Class class_archiv
     ''' </summary>
     Dim delCB As New SortedList
     Private Function checkParentCheckbox(ByVal inputNode As Object)
-        Dim aferg As System.Windows.Forms.TreeNode
-        aferg = inputNode
-        Dim bool As Boolean
-        bool = False
+        Dim knoten As System.Windows.Forms.TreeNode
+        knoten = inputNode
+        Dim gefunden As Boolean
+        gefunden = False
         ' Walks up from the node and reports whether any ancestor, up to and including the root,
         ' is checked. The node must lie below the root path, or Parent becomes Nothing before the
         ' loop ends.
-        While aferg.FullPath <> FormEmail.PfadDir
-            aferg = aferg.Parent
-            Dim aa As Boolean = aferg.Checked
+        While knoten.FullPath <> FormEmail.PfadDir
+            knoten = knoten.Parent
+            Dim aa As Boolean = knoten.Checked
             If aa = True Then
-                bool = True
+                gefunden = True
             End If
         End While
-        Return bool
+        Return gefunden
     End Function
     ''' <summary>
     ''' Only expanded children are descended into. Collapsed subtrees are loaded later and take
@@ -91,26 +91,26 @@ Public Class class_archiv
 
             FormEmail.PfadDir = FormEmail.saveGE.load("vorgabe_livebild_pfad_bilder")
             Call legeRootAn()
-            Dim binResult As String = ""
-            Using MDIParent As New class_save_read
-                binResult = MDIParent.leseIniKomplett("webcam_tree_blue.ini")
+            Dim blauePfade As String = ""
+            Using cs As New class_save_read
+                blauePfade = cs.leseIniKomplett("webcam_tree_blue.ini")
             End Using
             FormEmail.TreeView1.Nodes(0).Expand()
             ' The ini file holds '|' separated node paths. Each is shown in ListBox1, and the
             ' levels found in arrayGruppeNode are expanded.
-            Dim arrayDerBaumErweiterungNodes() As String = binResult.Split("|")
+            Dim arrayDerBaumErweiterungNodes() As String = blauePfade.Split("|")
             For Each VonNode_FullPath As String In arrayDerBaumErweiterungNodes
                 FormEmail.ListBox1.Items.Add(VonNode_FullPath)
                 Dim arrayNode_part_FullPathExp As String() = VonNode_FullPath.Split("\")
-                Dim schreibXYPfad_Absolut As String = ""
-                For Each VonTeilExpNodesplit As String In arrayNode_part_FullPathExp
+                Dim teilPfad As String = ""
+                For Each teil As String In arrayNode_part_FullPathExp
 
-                    schreibXYPfad_Absolut &= If(schreibXYPfad_Absolut = "", "", "\") & VonTeilExpNodesplit
-                    If FormEmail.arrayGruppeNode.IndexOfKey(schreibXYPfad_Absolut) > -1 Then
-                        FormEmail.arrayGruppeNode.Item(schreibXYPfad_Absolut).Expand()
+                    teilPfad &= If(teilPfad = "", "", "\") & teil
+                    If FormEmail.arrayGruppeNode.IndexOfKey(teilPfad) > -1 Then
+                        FormEmail.arrayGruppeNode.Item(teilPfad).Expand()
                     Else
                         Dim tempNodes As New TreeNode
-                        tempNodes = New TreeNode(schreibXYPfad_Absolut)
+                        tempNodes = New TreeNode(teilPfad)
                         Try
                             tempNodes.Expand()
                         Catch ex As Exception
@@ -141,27 +141,27 @@ Public Class class_archiv
         Dim bz As Integer
         Try
             Dim objInfo As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(pfad)
-            Dim _cRootNode As TreeNode
+            Dim knoten As TreeNode
             Dim icon() As Integer
             For Each di As System.IO.DirectoryInfo In objInfo.GetDirectories
                 icon = ZuordnungSymbole(di.Name)
-                _cRootNode = obj.Nodes.Add(di.Name, di.Name, icon(0), icon(1))
+                knoten = obj.Nodes.Add(di.Name, di.Name, icon(0), icon(1))
                 ' Folders loaded under a checked node start checked too and are recorded in
                 ' arrayUnterChecked with the load time.
                 If obj.Checked = True Then
-                    _cRootNode.Checked = True
-                    FormEmail.arrayUnterChecked.Add(_cRootNode.FullPath, Now())
+                    knoten.Checked = True
+                    FormEmail.arrayUnterChecked.Add(knoten.FullPath, Now())
                 End If
                 icon = ZuordnungSymbole(di.Name)
                 ' This placeholder child repeats the folder name. It gives the node an expand
                 ' sign, and up_AfterExpand replaces it with the real contents on first expand.
-                _cRootNode.Nodes.Add(di.Name, di.Name, icon(0), icon(1))
+                knoten.Nodes.Add(di.Name, di.Name, icon(0), icon(1))
                 Using q As New tree_farbe
-                    q.erfasseNode(pfad, di.FullName, _cRootNode, 0)
+                    q.erfasseNode(pfad, di.FullName, knoten, 0)
                 End Using
 
                 bz = bz + 1
-                Dim oe As TreeNode = _cRootNode
+                Dim oe As TreeNode = knoten
 
             Next
         Catch ex As Exception
@@ -170,21 +170,21 @@ Public Class class_archiv
         ' dateien
         Try
             Dim objInfo As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(pfad)
-            Dim _cRootNode As TreeNode
+            Dim knoten As TreeNode
 
             ' Only .jpg files are listed, and IndexOfKey keeps a file that already has a node from
             ' being added twice.
             For Each di As System.IO.FileInfo In objInfo.GetFiles("*.jpg")
                 If obj Is Nothing Then
                     If FormEmail.TreeView1.Nodes.IndexOfKey(di.Name) = -1 Then
-                        _cRootNode = FormEmail.TreeView1.Nodes.Add(di.Name, di.Name, 3, 4)
+                        knoten = FormEmail.TreeView1.Nodes.Add(di.Name, di.Name, 3, 4)
                     End If
                 Else
-                    If obj.Nodes.IndexOfKey(di.Name) = -1 Then _cRootNode = obj.Nodes.Add(di.Name, di.Name, 3, 4)
+                    If obj.Nodes.IndexOfKey(di.Name) = -1 Then knoten = obj.Nodes.Add(di.Name, di.Name, 3, 4)
                 End If
 
                 Using q As New tree_farbe
-                    q.erfasseNode(pfad, di.FullName, _cRootNode, 0)
+                    q.erfasseNode(pfad, di.FullName, knoten, 0)
                 End Using
 
             Next
@@ -268,9 +268,9 @@ Public Class class_archiv
         ' TextBox3.
         If e.Node.FullPath.Length - FormEmail.TextBox3.Text.Length = 26 Or e.Node.FullPath.Length - FormEmail.TextBox3.Text.Length = 47 Then
             If e.Node.FullPath.Length - FormEmail.TextBox3.Text.Length = 47 Then
-                Dim test As String = e.Node.FullPath.Substring(0, FormEmail.TextBox3.Text.Length + 26)
+                Dim pfadSerie As String = e.Node.FullPath.Substring(0, FormEmail.TextBox3.Text.Length + 26)
                 Using q As New Client
-                    q.uebertrageWerte(9300, test)
+                    q.uebertrageWerte(9300, pfadSerie)
                 End Using
             Else
                 Using q As New Client
@@ -323,13 +323,13 @@ Public Class class_archiv
 
 
         Dim pfadAktBild As String = inputWert.Substring(0, inputWert.LastIndexOf("\"))
-        Dim aa As Integer = 0
+        Dim anzahl As Integer = 0
         If FormEmail.anzahlMinus.IndexOfKey(pfadAktBild) = -1 Then
             FormEmail.anzahlMinus.Add(pfadAktBild, 1)
         Else
-            aa = FormEmail.anzahlMinus.Item(pfadAktBild)
-            aa = aa + 1
-            FormEmail.anzahlMinus.Item(pfadAktBild) = aa
+            anzahl = FormEmail.anzahlMinus.Item(pfadAktBild)
+            anzahl = anzahl + 1
+            FormEmail.anzahlMinus.Item(pfadAktBild) = anzahl
 
         End If
     End Sub
@@ -339,13 +339,13 @@ Public Class class_archiv
     ''' </summary>
     Private Function erzeugeArrayAusFile(ByVal inputFile As Object) As SortedList
         Dim tempList As New SortedList
-        Dim arrayHTML() As String = inputFile.Split("\")
-        Dim sNodeCheckYDirFullPath2 As String
+        Dim pfadTeile() As String = inputFile.Split("\")
+        Dim teilPfad As String
         Try
-            sNodeCheckYDirFullPath2 = FormEmail.PfadDir
-            For i = FormEmail.PfadDir.Split("\").Length To arrayHTML.Length - 1
-                sNodeCheckYDirFullPath2 = sNodeCheckYDirFullPath2 & "\" & arrayHTML(i)
-                tempList.Add(sNodeCheckYDirFullPath2, Now)
+            teilPfad = FormEmail.PfadDir
+            For i = FormEmail.PfadDir.Split("\").Length To pfadTeile.Length - 1
+                teilPfad = teilPfad & "\" & pfadTeile(i)
+                tempList.Add(teilPfad, Now)
             Next
         Catch ex As Exception
             FormEmail.anzeige_ListBox2_error("f archiv erzeugeArrayAusFile:" & ex.Message)
@@ -496,13 +496,13 @@ Public Class class_archiv
         ' Collapsing raises AfterCollapse, which drops entries from arrayExpandet. The expanded
         ' paths are therefore saved into arrayExpandetAfter first and copied back after
         ' CollapseAll.
-        For Each loeschPfadAccesKey As String In FormEmail.arrayExpandet.Keys
+        For Each pfad As String In FormEmail.arrayExpandet.Keys
 
-            If FormEmail.arrayExpandetAfter.IndexOfKey(loeschPfadAccesKey) = -1 Then FormEmail.arrayExpandetAfter.Add(loeschPfadAccesKey, Now())
+            If FormEmail.arrayExpandetAfter.IndexOfKey(pfad) = -1 Then FormEmail.arrayExpandetAfter.Add(pfad, Now())
         Next
         FormEmail.TreeView1.CollapseAll()
-        For Each loeschPfadAccesKey As String In FormEmail.arrayExpandetAfter.Keys
-            If FormEmail.arrayExpandet.IndexOfKey(loeschPfadAccesKey) = -1 Then FormEmail.arrayExpandet.Add(loeschPfadAccesKey, Now())
+        For Each pfad As String In FormEmail.arrayExpandetAfter.Keys
+            If FormEmail.arrayExpandet.IndexOfKey(pfad) = -1 Then FormEmail.arrayExpandet.Add(pfad, Now())
         Next
         Dim n As TreeNode = FormEmail.TreeView1.Nodes(0)
         Call zeigeNodes(n)

@@ -40,7 +40,7 @@ Public Class class_crypt
     End Function
 
     Public Function Decrypt(ByVal str As String) As String
-        Dim [from] As String()
+        Dim codiert As String()
         If (str.IndexOf("\") = -1) Or (str.Length = 0) Then Return ""
         Try
             Dim ch As Char
@@ -49,10 +49,10 @@ Public Class class_crypt
             str = str.Substring(0, str.LastIndexOf("\"))
             ' Every coded character is followed by one "\" and may be a "\" itself: it stands at every
             ' second place.
-            [from] = str.Where(Function(c, i) i Mod 2 = 0).Select(Function(c) c.ToString).ToArray()
+            codiert = str.Where(Function(c, i) i Mod 2 = 0).Select(Function(c) c.ToString).ToArray()
 
 
-            For Each ch In [from]
+            For Each ch In codiert
                 a = Asc(ch)
                 result &= Chr(a Xor b).ToString
             Next

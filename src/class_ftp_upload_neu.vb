@@ -21,8 +21,8 @@ Public Class class_ftp_upload_neu
 
 
     Public Sub Upload2(ByVal fileName As String, ByVal uploadUrl As String)
-        Dim inputStream As Stream = Nothing
-        Dim outputFile As FileStream = Nothing
+        Dim requestStream As Stream = Nothing
+        Dim inputFile As FileStream = Nothing
         Dim response As FtpWebResponse = Nothing
 
         Try
@@ -37,24 +37,24 @@ Public Class class_ftp_upload_neu
 
             'copy the file specified into the upload stream
 
-            inputStream = request.GetRequestStream()
-            outputFile = File.Open(fileName, FileMode.Open)
+            requestStream = request.GetRequestStream()
+            inputFile = File.Open(fileName, FileMode.Open)
 
             Const bufferLength As Integer = 1024
             Dim buffer(bufferLength) As Byte
             Dim count As Integer
 
             Do
-                count = outputFile.Read(buffer, 0, buffer.Length)
+                count = inputFile.Read(buffer, 0, buffer.Length)
                 If count = 0 Then
                     Exit Do
                 End If
 
-                inputStream.Write(buffer, 0, count)
+                requestStream.Write(buffer, 0, count)
             Loop While True
 
             'make sure we flush and push out all the bytes (ensures we close correctly)
-            inputStream.Close()
+            requestStream.Close()
 
             'send the request/file and get the response back
             response = DirectCast(request.GetResponse(), FtpWebResponse)
@@ -66,11 +66,11 @@ Public Class class_ftp_upload_neu
             If response IsNot Nothing Then
                 response.Close()
             End If
-            If outputFile IsNot Nothing Then
-                outputFile.Close()
+            If inputFile IsNot Nothing Then
+                inputFile.Close()
             End If
-            If inputStream IsNot Nothing Then
-                inputStream.Close()
+            If requestStream IsNot Nothing Then
+                requestStream.Close()
             End If
         End Try
     End Sub
@@ -124,16 +124,16 @@ Public Class class_ftp_upload_neu
         Try
             lb.Clear()
 
-            Dim delimstr As String() = wort.Split(New Char() {"|"c})
+            Dim strings As String() = wort.Split(New Char() {"|"c})
             Dim letzter As String = ""
-            For Each delim As String In delimstr
+            For Each part As String In strings
                 ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
-                Dim kompl As String() = delim.Split(New Char() {"="c}, 2)
-                If kompl.Length = 1 And delim <> "" And letzter <> "" Then
-                    lb(letzter) = lb(letzter) & "|" & delim
-                ElseIf kompl.Length = 2 And kompl(0) <> "" Then
-                    lb.Add(kompl(0), kompl(1))
-                    letzter = kompl(0)
+                Dim nameWert As String() = part.Split(New Char() {"="c}, 2)
+                If nameWert.Length = 1 And part <> "" And letzter <> "" Then
+                    lb(letzter) = lb(letzter) & "|" & part
+                ElseIf nameWert.Length = 2 And nameWert(0) <> "" Then
+                    lb.Add(nameWert(0), nameWert(1))
+                    letzter = nameWert(0)
                 End If
 
             Next

@@ -1,7 +1,7 @@
 Imports System.Diagnostics
 Public Class class_testFenster
     Implements IDisposable
-    Private lnkMsft As LinkLabel
+    Private lnkUrl As LinkLabel
     Private lnkEmail As LinkLabel
     Private disposedValue As Boolean = False        ' To detect redundant calls
 
@@ -14,13 +14,13 @@ Public Class class_testFenster
             FormEmail.TextBox1.Text = "http://192.168.1.12/jpg/image.jpg"
             FormEmail.TextBox1.Focus()
         Else
-            lnkMsft = New LinkLabel
-            lnkMsft.Text = FormEmail.TextBox1.Text
-            lnkMsft.Location = New Point(3, 25)
-            lnkMsft.AutoSize = True
-            lnkMsft.BorderStyle = Windows.Forms.BorderStyle.None
-            lnkMsft.LinkArea = New LinkArea(0, lnkMsft.Text.Length)
-            AddHandler lnkMsft.LinkClicked, AddressOf lnkMsft_LinkClicked
+            lnkUrl = New LinkLabel
+            lnkUrl.Text = FormEmail.TextBox1.Text
+            lnkUrl.Location = New Point(3, 25)
+            lnkUrl.AutoSize = True
+            lnkUrl.BorderStyle = Windows.Forms.BorderStyle.None
+            lnkUrl.LinkArea = New LinkArea(0, lnkUrl.Text.Length)
+            AddHandler lnkUrl.LinkClicked, AddressOf lnkUrl_LinkClicked
 
             lnkEmail = New LinkLabel
             lnkEmail.Text = "mailto:hilfe@kamera-support.example"
@@ -57,15 +57,15 @@ Public Class class_testFenster
                         "Ihnen gern kostenfrei."
 
             nachricht.Controls.Add(txtin)
-            nachricht.Controls.Add(lnkMsft)
+            nachricht.Controls.Add(lnkUrl)
             nachricht.Controls.Add(txt)
             nachricht.Controls.Add(lnkEmail)
         End If
     End Sub
-    Private Sub lnkMsft_LinkClicked(ByVal sender As Object, _
+    Private Sub lnkUrl_LinkClicked(ByVal sender As Object, _
          ByVal e As LinkLabelLinkClickedEventArgs)
-        lnkMsft.Links(lnkMsft.Links.IndexOf(e.Link)).Visited = True
-        Process.Start(lnkMsft.Text)
+        lnkUrl.Links(lnkUrl.Links.IndexOf(e.Link)).Visited = True
+        Process.Start(lnkUrl.Text)
     End Sub
     Private Sub lnkEmail_LinkClicked(ByVal sender As Object, _
          ByVal e As LinkLabelLinkClickedEventArgs)

@@ -25,12 +25,12 @@ Public Class class_write_protokoll
                 Dim eingabe As String = sr.ReadToEnd()
                 sr.Close()
                 fs.Close()
-                Dim t() As String = eingabe.Split(New String() {vbCrLf}, StringSplitOptions.None)
-                Dim anfangsei As Integer = t.Length - 1
-                Dim endeBei As Integer = t.Length - 1 - Math.Min(30, t.Length - 1)
-                For i As Integer = anfangsei To endeBei Step -1
-                    If t(i).Length > 0 Then
-                        FormEmail.ListBox4.Items.Add(t(i))
+                Dim zeilen() As String = eingabe.Split(New String() {vbCrLf}, StringSplitOptions.None)
+                Dim anfangBei As Integer = zeilen.Length - 1
+                Dim endeBei As Integer = zeilen.Length - 1 - Math.Min(30, zeilen.Length - 1)
+                For i As Integer = anfangBei To endeBei Step -1
+                    If zeilen(i).Length > 0 Then
+                        FormEmail.ListBox4.Items.Add(zeilen(i))
                     End If
                 Next
             Else

@@ -14,16 +14,16 @@ Public Class class_save_read
         path = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) + "\" + nameIni
 
 
-        Dim vorgabeInput As String = ""
+        Dim codiert As String = ""
 
         Using oEncrypt As New class_crypt
-            vorgabeInput = oEncrypt.VernamCode(inpuText, FormEmail.vorgabe_password)
+            codiert = oEncrypt.VernamCode(inpuText, FormEmail.vorgabe_password)
         End Using
 
         Using fs As FileStream = File.Create(path)
 
             ' Add text to the file.
-            AddText(fs, vorgabeInput)
+            AddText(fs, codiert)
 
         End Using
 
@@ -64,19 +64,19 @@ Public Class class_save_read
             Return ""
         End If
 
-        Dim vorgabeInput As String = ""
+        Dim klartext As String = ""
 
         Using fs As New FileStream(path, FileMode.Open)
             Using orig As New StreamReader(fs)
-                Dim testInput As String = orig.ReadToEnd()
+                Dim gelesen As String = orig.ReadToEnd()
                 Using oEncrypt As New class_crypt
-                    vorgabeInput = oEncrypt.VernamCode(testInput, FormEmail.vorgabe_password)
+                    klartext = oEncrypt.VernamCode(gelesen, FormEmail.vorgabe_password)
                 End Using
 
             End Using
         End Using
 
-        Return vorgabeInput
+        Return klartext
 
     End Function
 
@@ -231,12 +231,12 @@ Public Class class_schreibe_combobox
             Dim letzter As String = ""
             For Each part In strings
                 ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
-                Dim timeParts As String() = part.Split(New Char() {"="c}, 2)
-                If timeParts.Length = 1 And part <> "" And letzter <> "" Then
+                Dim nameWert As String() = part.Split(New Char() {"="c}, 2)
+                If nameWert.Length = 1 And part <> "" And letzter <> "" Then
                     lb(letzter) = lb(letzter) & "|" & part
-                ElseIf timeParts.Length = 2 And timeParts(0) <> "" Then
-                    lb.Add(timeParts(0), timeParts(1))
-                    letzter = timeParts(0)
+                ElseIf nameWert.Length = 2 And nameWert(0) <> "" Then
+                    lb.Add(nameWert(0), nameWert(1))
+                    letzter = nameWert(0)
                 End If
             Next
 
@@ -449,8 +449,8 @@ Public Class class_sendEmail
 
             Dim gelesenINI As String = ""
 
-            Using key As New class_save_read()
-                gelesenINI = key.leseIniKomplett("webcam_email.ini")
+            Using cs As New class_save_read()
+                gelesenINI = cs.leseIniKomplett("webcam_email.ini")
             End Using
 
 
@@ -482,13 +482,13 @@ Public Class class_sendEmail
             Dim letzter As String = ""
             For Each part In strings
                 ' Only the first "=" ends the name; a part without one is the rest of a value that held "|".
-                Dim timeParts As String() = part.Split(New Char() {"="c}, 2)
+                Dim nameWert As String() = part.Split(New Char() {"="c}, 2)
                 ' combobox und listbox wert einsetzen
-                If timeParts.Length = 1 And part <> "" And letzter <> "" Then
+                If nameWert.Length = 1 And part <> "" And letzter <> "" Then
                     lb(letzter) = lb(letzter) & "|" & part
-                ElseIf timeParts.Length = 2 And timeParts(0) <> "" Then
-                    lb.Add(timeParts(0), timeParts(1))
-                    letzter = timeParts(0)
+                ElseIf nameWert.Length = 2 And nameWert(0) <> "" Then
+                    lb.Add(nameWert(0), nameWert(1))
+                    letzter = nameWert(0)
                 End If
             Next
 

@@ -44,13 +44,13 @@ Public Class class_livebild
             fullsizeImage = New Bitmap(imLiv1)
             fullsizeImage2 = New Bitmap(imLiv2)
             Dim x, y As Integer
-            Dim werte, maxCount As Integer
+            Dim anzahlPixel, maxCount As Integer
             Dim farbe As Drawing.Color
             Dim farbe2 As Drawing.Color
-            Dim label1text As String
+            Dim alarmNummer As String
             Dim ue As Client
 
-            werte = 0
+            anzahlPixel = 0
             ' Number of changed pixels needed to raise an alarm. With sensitivity 40 this is 200 -
             ' 60 = 140 and with 100 it is 50; because of Abs, values above 133 make the threshold
             ' grow again.
@@ -66,10 +66,10 @@ Public Class class_livebild
                     ' While Timer2_simulator is set, the very first pixel counts and triggers at
                     ' once.
                     If Math.Abs((CInt(farbe.R) - farbe2.R)) > 50 Or mF.Timer2_simulator Then
-                        werte = werte + 1
+                        anzahlPixel = anzahlPixel + 1
                         ' The counter runs over the whole frame, not per region, so scattered
                         ' small changes add up just like one large change.
-                        If werte > maxCount Or mF.Timer2_simulator Then
+                        If anzahlPixel > maxCount Or mF.Timer2_simulator Then
                             ' Clearing the flag makes a simulated alarm fire once. Enabling Timer2
                             ' stops UP_tick1 from comparing again until Timer2 is switched off.
                             mF.Timer2_simulator = False
@@ -78,11 +78,11 @@ Public Class class_livebild
                             Dim count As Integer
                             count = mF.erzeugeCount()
 
-                            label1text = count.ToString
+                            alarmNummer = count.ToString
                             mF.ListBox5.Items.Add("start_now " & Now.ToString & " " & Now.Millisecond.ToString & " " & mF.Timer2.Enabled.ToString & " " & mF.Timer2.Interval.ToString)
-                            mF.ListBox5.Items.Add("countBilder " & label1text)
+                            mF.ListBox5.Items.Add("countBilder " & alarmNummer)
 
-                            werte = 0
+                            anzahlPixel = 0
 
                             ue = New Client
                             Using ue
@@ -90,7 +90,7 @@ Public Class class_livebild
                                     ' Pipe-separated fields in this order: URL, login, password,
                                     ' TextBox3, ComboBox2, ComboBox3, image count. The receiver on
                                     ' port 9100 depends on this order.
-                                    .uebertrageWerte(9100, mF.TextBox1.Text & "|" & mF.camera_ln & "|" & mF.camera_lp & "|" & mF.TextBox3.Text & "|" & mF.ComboBox2.Text & "|" & mF.ComboBox3.Text & "|" & label1text)
+                                    .uebertrageWerte(9100, mF.TextBox1.Text & "|" & mF.camera_ln & "|" & mF.camera_lp & "|" & mF.TextBox3.Text & "|" & mF.ComboBox2.Text & "|" & mF.ComboBox3.Text & "|" & alarmNummer)
                                 End With
                             End Using
 
@@ -179,8 +179,8 @@ Public Class class_livebild
         End If
         Return True
     End Function
-    Function ShowMyImage(ByVal obj As PictureBox, ByVal fileToDisplay As Image)
-        Dim bmpImage As New Bitmap(fileToDisplay, obj.Width, obj.Height)
+    Function ShowMyImage(ByVal obj As PictureBox, ByVal imageToDisplay As Image)
+        Dim bmpImage As New Bitmap(imageToDisplay, obj.Width, obj.Height)
 
         Return bmpImage
     End Function
