@@ -129,8 +129,7 @@ Public Class Client
     End Sub
 
     Public Sub DatenAusgabe(ByVal Zeile As String)
-        Dim b() As String
-        b = (Zeile.Split("_"))
+        Dim b() As String = Zeile.Split("_")
         If ergWerte.IndexOfKey(b(0)) = -1 Then
             ergWerte(b(0)) = b(1)
             leseWerte.Remove(b(0))

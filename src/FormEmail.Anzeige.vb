@@ -47,7 +47,7 @@ Partial Public Class FormEmail
 
         ' This runs for both True and False, so every call sets the window back to 611 by 529
         ' pixels and undoes any resize the user made.
-        Me.Size = New Point(611, 529)
+        Me.Size = New Size(611, 529)
 
     End Sub
 

@@ -74,8 +74,7 @@ Partial Public Class FormEmail
         For Each obj As Object In GroupBox3.Controls
             ' Checked is read late-bound, so every control in GroupBox3 must have a Checked
             ' property. Only checked controls are stored, each with the value True.
-            Dim check As Boolean = obj.Checked
-            If check = True Then
+            If obj.Checked = True Then
                 listeGrundeinstelungZP.Add(obj.Name, obj.Checked)
             End If
         Next
@@ -670,11 +669,8 @@ Partial Public Class FormEmail
         ' Any mouse button on the tray icon hides the form. The right button opens the menu at the
         ' cursor, and the left button closes it.
         Me.Visible = False
-        Dim Punkt As New Point
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Punkt.X = Cursor.Position.X
-            Punkt.Y = Cursor.Position.Y
-            ContextMenuStrip1.Show(Punkt)
+            ContextMenuStrip1.Show(Cursor.Position)
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then

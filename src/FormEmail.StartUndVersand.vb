@@ -116,12 +116,6 @@ Partial Public Class FormEmail
                     Timer1.Interval = CInt(saveGE.load("vorgabe_livebild_anzahl_bilder_sekunde"))
                 End If
             End If
-            If Label53.Text <> "" Then
-                Try
-                Catch ex As Exception
-
-                End Try
-            End If
 
 
 

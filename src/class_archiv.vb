@@ -6,17 +6,14 @@ Public Class class_archiv
     ''' </summary>
     Dim delCB As New SortedList
     Private Function checkParentCheckbox(ByVal inputNode As Object)
-        Dim knoten As System.Windows.Forms.TreeNode
-        knoten = inputNode
-        Dim gefunden As Boolean
-        gefunden = False
+        Dim knoten As System.Windows.Forms.TreeNode = inputNode
+        Dim gefunden As Boolean = False
         ' Walks up from the node and reports whether any ancestor, up to and including the root,
         ' is checked. The node must lie below the root path, or Parent becomes Nothing before the
         ' loop ends.
         While knoten.FullPath <> FormEmail.PfadDir
             knoten = knoten.Parent
-            Dim aa As Boolean = knoten.Checked
-            If aa = True Then
+            If knoten.Checked = True Then
                 gefunden = True
             End If
         End While
@@ -109,8 +106,7 @@ Public Class class_archiv
                     If FormEmail.arrayGruppeNode.IndexOfKey(teilPfad) > -1 Then
                         FormEmail.arrayGruppeNode.Item(teilPfad).Expand()
                     Else
-                        Dim tempNodes As New TreeNode
-                        tempNodes = New TreeNode(teilPfad)
+                        Dim tempNodes As New TreeNode(teilPfad)
                         Try
                             tempNodes.Expand()
                         Catch ex As Exception
@@ -138,7 +134,6 @@ Public Class class_archiv
         rootnode.Expand()
     End Sub
     Private Sub schreibeTree(ByVal obj As TreeNode, ByVal pfad As String, ByVal woher As String)
-        Dim bz As Integer
         Try
             Dim objInfo As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(pfad)
             Dim knoten As TreeNode
@@ -152,16 +147,12 @@ Public Class class_archiv
                     knoten.Checked = True
                     FormEmail.arrayUnterChecked.Add(knoten.FullPath, Now())
                 End If
-                icon = ZuordnungSymbole(di.Name)
                 ' This placeholder child repeats the folder name. It gives the node an expand
                 ' sign, and up_AfterExpand replaces it with the real contents on first expand.
                 knoten.Nodes.Add(di.Name, di.Name, icon(0), icon(1))
                 Using q As New tree_farbe
                     q.erfasseNode(pfad, di.FullName, knoten, 0)
                 End Using
-
-                bz = bz + 1
-                Dim oe As TreeNode = knoten
 
             Next
         Catch ex As Exception
@@ -367,9 +358,6 @@ Public Class class_archiv
         End If
         Try
 
-            Dim test As New Windows.Forms.Label
-            test.Location = FormEmail.TreeView1.Location
-            test.Text = "Bitte warten"
             ' The tree stays hidden while nodes are removed. It is made visible again in the
             ' second Try, so it returns even when the first block fails.
             FormEmail.TreeView1.Visible = False
@@ -504,8 +492,7 @@ Public Class class_archiv
         For Each pfad As String In FormEmail.arrayExpandetAfter.Keys
             If FormEmail.arrayExpandet.IndexOfKey(pfad) = -1 Then FormEmail.arrayExpandet.Add(pfad, Now())
         Next
-        Dim n As TreeNode = FormEmail.TreeView1.Nodes(0)
-        Call zeigeNodes(n)
+        Call zeigeNodes(FormEmail.TreeView1.Nodes(0))
 
     End Sub
     Private Sub zeigeNodes(ByVal n As TreeNode)
@@ -557,7 +544,6 @@ Public Class class_archiv
             ' enumerated.
             delCB.Clear()
             Try
-                Dim i As Integer = 0
                 For Each KEY As String In FormEmail.arrayChecked.Keys
                     If FormEmail.arrayGruppeNode.IndexOfKey(KEY) > -1 Then
                         If delCB.IndexOfKey(KEY) = -1 Then delCB.Add(KEY, Now)
@@ -566,7 +552,6 @@ Public Class class_archiv
 
                         End If
                     End If
-                    i = i + 1
                 Next
                 For Each KEY As String In delCB.Keys
                     FormEmail.arrayGruppeNode.Item(KEY).Checked = False

@@ -41,9 +41,7 @@ Public Class class_berechneOnlineZeit
         Dim sek As Integer = CInt(sekI)
 
         Dim rest As Integer = sek Mod 60
-        Dim mn As Double = (sek - rest) / 60
-        Dim M As Integer = CInt(mn)
-        Return New class_rest(M, rest)
+        Return New class_rest(CInt((sek - rest) / 60), rest)
     End Function
 
     Private Function getStunden(ByVal sekI) As class_rest
@@ -51,9 +49,7 @@ Public Class class_berechneOnlineZeit
         Dim sek As Integer = CInt(sekI)
 
         Dim rest As Integer = sek Mod 3600
-        Dim mn As Double = (sek - rest) / 3600
-        Dim M As Integer = CInt(mn)
-        Return New class_rest(M, rest)
+        Return New class_rest(CInt((sek - rest) / 3600), rest)
 
 
     End Function
@@ -63,9 +59,7 @@ Public Class class_berechneOnlineZeit
         Dim sek As Integer = CInt(sekI)
 
         Dim rest As Integer = sek Mod 86400
-        Dim mn As Double = (sek - rest) / 86400
-        Dim M As Integer = CInt(mn)
-        Return New class_rest(M, rest)
+        Return New class_rest(CInt((sek - rest) / 86400), rest)
 
 
     End Function

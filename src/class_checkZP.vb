@@ -40,8 +40,7 @@ Public Class class_checkZP
         Else
             ' Index order matches Date.DayOfWeek, with Sunday at 0.
             Dim wochentagarray() As String = {"so", "mo", "di", "mi", "d", "fr", "sa"}
-            Dim jetzt As New Date
-            jetzt = Now
+            Dim jetzt As Date = Now
             ' Yesterday's weekday is needed because a window that starts yesterday evening and
             ' ends this morning is stored under yesterday's key.
             Dim vortag As Date = Now.AddDays(-1)
@@ -53,7 +52,6 @@ Public Class class_checkZP
             ' are built in the same four-digit form, so plain string comparison orders them like
             ' times.
             Dim jetzt_ZPvergleich As String = zweiStellen(jetzt.Hour) & zweiStellen(jetzt.Minute)
-            Dim jetzt_Email As String = jetzt.Year & zweiStellen(jetzt.Month) & zweiStellen(jetzt.Day) & jetzt_ZPvergleich
 
             '-------------------------email------------------------------------------------------
             Try
@@ -257,8 +255,7 @@ Public Class class_checkZP
     Function convBMPtoICO(ByVal theBMP As Image, ByVal newSize As Size) As Icon
         Try
             If Not icons.ContainsKey(theBMP) Then
-                Dim thumb As New Bitmap(newSize.Width, newSize.Height)
-                thumb = theBMP
+                Dim thumb As Bitmap = theBMP
                 icons(theBMP) = Icon.FromHandle(thumb.GetHicon)
             End If
             convBMPtoICO = icons(theBMP)
@@ -443,15 +440,13 @@ quit_area:
             Return True
         Else
             Dim wochentagarray() As String = {"so", "mo", "di", "mi", "d", "fr", "sa"}
-            Dim jetzt As New Date
-            jetzt = Now
+            Dim jetzt As Date = Now
             Dim vortag As Date = Now.AddDays(-1)
             Dim jetzt_wochentag_string As String = wochentagarray(jetzt.DayOfWeek)
             Dim vortag_wochentag_string As String = wochentagarray(vortag.DayOfWeek)
             Dim ZP_von As String = ""
             Dim ZP_bis As String = ""
             Dim jetzt_ZPvergleich As String = zweiStellen(jetzt.Hour) & zweiStellen(jetzt.Minute)
-            Dim jetzt_Email As String = jetzt.Year & zweiStellen(jetzt.Month) & zweiStellen(jetzt.Day) & jetzt_ZPvergleich
 
             '-------------------------aufz------------------------------------------------
             Try

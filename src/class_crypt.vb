@@ -5,7 +5,7 @@ Imports System.Security.Cryptography.DES
 Public Class class_crypt
     Implements IDisposable
 
-    Public Function crypt_decrypt(ByVal [check] As String, ByVal Wort As String, ByVal [check2] As Boolean)
+    Public Function crypt_decrypt(ByVal check As String, ByVal Wort As String, ByVal check2 As Boolean)
         If check = "crypt" Then
             Return crypt(Wort)
         ElseIf check = "decrypt" Then
@@ -27,7 +27,7 @@ Public Class class_crypt
                 For Each ch In c
                     a = Asc(ch)
 
-                    result &= (Chr(a Xor b)).ToString & "\"
+                    result &= Chr(a Xor b) & "\"
                 Next
 
                 result &= b.ToString
@@ -54,7 +54,7 @@ Public Class class_crypt
 
             For Each ch In codiert
                 a = Asc(ch)
-                result &= Chr(a Xor b).ToString
+                result &= Chr(a Xor b)
             Next
 
             Return result
@@ -64,14 +64,14 @@ Public Class class_crypt
         Return ""
     End Function
 
-    Public Function crypt_decrypt2(ByVal [check] As String, ByVal Wort As String, ByVal [check2] As Boolean)
+    Public Function crypt_decrypt2(ByVal check As String, ByVal Wort As String, ByVal check2 As Boolean)
         If (check <> "crypt") And (check <> "decrypt") Then Return ""
 
         Dim sr As StreamReader, sw As StreamWriter, crm As CryptoStream
 
         Try
             'erstellt ein crypt-Objekt
-            With CType(DES.Create(), DESCryptoServiceProvider)
+            With DES.Create()
                 .Key = Encoding.Default.GetBytes("KEY_HERE")
                 .IV = Encoding.Default.GetBytes("KEY_HERE")
                 'here we will encrypt the string

@@ -4,8 +4,7 @@ Public Class class_erstelle_combobox_seite1
     Private tabSeiten As New List(Of class_tabSeite)
 
     Public Sub erstelleBox()
-        Dim ii As Integer = 0
-        For ii = 0 To FormEmail.TabControl1.TabCount - 1
+        For ii As Integer = 0 To FormEmail.TabControl1.TabCount - 1
             tabSeiten.Add(New class_tabSeite(FormEmail.TabControl1.TabPages(ii).Text, ii))
         Next
 
@@ -15,13 +14,10 @@ Public Class class_erstelle_combobox_seite1
         FormEmail.ComboBox1.ValueMember = "Index"
     End Sub
     Public Sub zoGE(ByVal ProtokollSchreiben As Boolean)
-        Dim pp As New class_write_protokoll
         With FormEmail
             .saveGE.save("vorgabe_url", .TextBox1.Text)
             .saveGE.save("vorgabe_pfad_protokoll", .TextBox4.Text)
             .saveGE.save("vorgabe_livebild_pfad_bilder", .TextBox3.Text)
-            If .saveGE.load("vorgabe_livebild_anzahl_bilder_sekunde") <> .Label53.Text Then
-            End If
             .saveGE.save("vorgabe_livebild_anzahl_bilder_sekunde", .Label53.Text)
             .saveGE.save("vorgabe_alarm_anzahl_bilder", .ComboBox2.Text)
             .saveGE.save("vorgabe_alarm_anzahl_bilder_sekunde", .ComboBox3.Text)

@@ -145,7 +145,6 @@ Public Class class_ftp_upload_neu
     Private Sub schreibeP(ByVal textI As String)
         Dim pp As New class_write_protokoll
         pp.schreibeProtokoll(textI)
-        pp = Nothing
     End Sub
 
     Private ThisPropertyValue As Integer

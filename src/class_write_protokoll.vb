@@ -15,7 +15,6 @@ Public Class class_write_protokoll
             If neusteDatei <> "" Then
                 FormEmail.Label50.Text = neusteDatei.Substring(neusteDatei.LastIndexOf("\") + 1)
                 Dim fiFileTest As New FileInfo(neusteDatei)
-                Dim exit_loop As Integer = 0
                 If Not fiFileTest.Exists Then
                     Exit Sub
                 End If

@@ -211,7 +211,7 @@ Public Class class_schreibe_combobox
 
                 Try
                     If TypeOf lb(ctrl.Name) Is Integer Then
-                        ctrl.Text = CInt(lb(ctrl.Name))
+                        ctrl.Text = lb(ctrl.Name)
                     End If
 
                 Catch ex As Exception
@@ -387,8 +387,6 @@ Public Class class_sendEmail
                     .DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
                     .Credentials = New Net.NetworkCredential(emailanmeldename, emailkennwort)
                 End With
-
-                Dim zeitpunkt As Date = Now
 
                 With oMail
                     .Subject = emailbetreff

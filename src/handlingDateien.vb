@@ -21,9 +21,7 @@ Public Class class_livebild
     End Sub
     Function BytesToImage(ByVal ByteArray As Byte()) As Drawing.Image
         Dim Converter As New ImageConverter
-        Dim retImage As Drawing.Image
-        retImage = Converter.ConvertFrom(ByteArray)
-        Return (retImage)
+        Return Converter.ConvertFrom(ByteArray)
     End Function
     Sub vergleichePixel(ByVal imLiv1 As Drawing.Image, ByVal imLiv2 As Drawing.Image)
 
@@ -48,7 +46,6 @@ Public Class class_livebild
             Dim farbe As Drawing.Color
             Dim farbe2 As Drawing.Color
             Dim alarmNummer As String
-            Dim ue As Client
 
             anzahlPixel = 0
             ' Number of changed pixels needed to raise an alarm. With sensitivity 40 this is 200 -
@@ -75,8 +72,7 @@ Public Class class_livebild
                             mF.Timer2_simulator = False
                             mF.Timer2.Enabled = True
 
-                            Dim count As Integer
-                            count = mF.erzeugeCount()
+                            Dim count As Integer = mF.erzeugeCount()
 
                             alarmNummer = count.ToString
                             mF.ListBox5.Items.Add("start_now " & Now.ToString & " " & Now.Millisecond.ToString & " " & mF.Timer2.Enabled.ToString & " " & mF.Timer2.Interval.ToString)
@@ -84,8 +80,7 @@ Public Class class_livebild
 
                             anzahlPixel = 0
 
-                            ue = New Client
-                            Using ue
+                            Using ue As New Client
                                 With ue
                                     ' Pipe-separated fields in this order: URL, login, password,
                                     ' TextBox3, ComboBox2, ComboBox3, image count. The receiver on
@@ -160,7 +155,6 @@ Public Class class_livebild
                     roh.Dispose()
                     If alt IsNot Nothing Then alt.Dispose()
                 End If
-                wc.Dispose()
             Finally
                 If Not wc Is Nothing Then wc.Dispose()
             End Try
@@ -180,9 +174,7 @@ Public Class class_livebild
         Return True
     End Function
     Function ShowMyImage(ByVal obj As PictureBox, ByVal imageToDisplay As Image)
-        Dim bmpImage As New Bitmap(imageToDisplay, obj.Width, obj.Height)
-
-        Return bmpImage
+        Return New Bitmap(imageToDisplay, obj.Width, obj.Height)
     End Function
     Private Sub ergBild1(sender As Object, e As System.Net.DownloadDataCompletedEventArgs)
         FormEmail.myIm1 = BytesToImage(e.Result)
@@ -298,10 +290,8 @@ Public Class class_message_dialog
         If anfrage = "" Then
             Return 0
         End If
-        Dim atwort As DialogResult
-        atwort = MessageBox.Show(anfrage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         ' The DialogResult is returned as its number.
-        Return atwort
+        Return MessageBox.Show(anfrage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
     End Function
     Public Sub info(info)
         MessageBox.Show(info, "", MessageBoxButtons.OK, MessageBoxIcon.Question)
@@ -425,8 +415,7 @@ Public Class class_portsUndAnwendungen
 
                 ' Start the server on the specified port
                 Dim ipAddress As System.Net.IPAddress = System.Net.Dns.GetHostEntry("localhost").AddressList(0)
-                Dim tcpListener As System.Net.Sockets.TcpListener
-                tcpListener = New System.Net.Sockets.TcpListener(ipAddress, Port)
+                Dim tcpListener As New System.Net.Sockets.TcpListener(ipAddress, Port)
                 tcpListener.Start()
                 tcpListener.Stop()
 
@@ -531,8 +520,8 @@ Public Class class_regler
             Dim pos As Integer = regler.Location.X
             ' e.X is relative to the knob, so the knob moves by the pointer offset. A move that
             ' would leave 0..Width - 11 is ignored and the knob stays put.
-            If regler.Location.X + e.X.ToString >= 0 And regler.Location.X + e.X.ToString <= regler_ug.Width - 11 Then
-                pos = regler.Location.X + e.X.ToString
+            If regler.Location.X + e.X >= 0 And regler.Location.X + e.X <= regler_ug.Width - 11 Then
+                pos = regler.Location.X + e.X
                 regler.Location = New Point(pos, regler.Location.Y)
                 berechnePosLabel1()
             End If
@@ -550,8 +539,8 @@ Public Class class_regler
     Sub mouse_move30(ByVal e As MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Left And mouse_down And regler.Location.X >= 0 And regler.Location.X <= regler_ug.Width - 11 Then
             Dim pos As Integer = regler.Location.X
-            If regler.Location.X + e.X.ToString >= 0 And regler.Location.X + e.X.ToString <= regler_ug.Width - 11 Then
-                pos = regler.Location.X + e.X.ToString
+            If regler.Location.X + e.X >= 0 And regler.Location.X + e.X <= regler_ug.Width - 11 Then
+                pos = regler.Location.X + e.X
                 regler.Location = New Point(pos, regler.Location.Y)
                 berechnePosLabel30()
             End If
