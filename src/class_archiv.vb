@@ -90,7 +90,7 @@ Public Class class_archiv
             Call legeRootAn()
             Dim blauePfade As String = ""
             Using cs As New class_save_read
-                blauePfade = cs.leseIniKomplett("webcam_tree_blue.ini")
+                blauePfade = cs.leseIniKomplett(tree_farbe.iniBlau)
             End Using
             FormEmail.TreeView1.Nodes(0).Expand()
             ' The ini file holds '|' separated node paths. Each is shown in ListBox1, and the

@@ -86,7 +86,7 @@ Public Class class_ftp_upload_neu
 
             Dim txtt As String = ""
             Using sr As New class_save_read()
-                txtt = sr.leseIniKomplett("webcam_ftp.ini")
+                txtt = sr.leseIniKomplett(ini_file)
 
             End Using
 

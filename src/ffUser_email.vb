@@ -448,7 +448,7 @@ Public Class class_sendEmail
             Dim gelesenINI As String = ""
 
             Using cs As New class_save_read()
-                gelesenINI = cs.leseIniKomplett("webcam_email.ini")
+                gelesenINI = cs.leseIniKomplett(strPfadEmail)
             End Using
 
 

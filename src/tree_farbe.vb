@@ -6,7 +6,7 @@
 Public Class tree_farbe
     Implements IDisposable
 
-    Private Const iniBlau As String = "webcam_tree_blue.ini"
+    Friend Const iniBlau As String = "webcam_tree_blue.ini"
     Private Shared gesehen As List(Of String)
 
     ''' <summary>
