@@ -34,7 +34,15 @@ Public Class EinstellungenTests
                    f.Label53.Text = "3"
                    f.ComboBox2.Text = "10"
                    f.ComboBox3.Text = "5"
+                   ' The start tab is chosen by its text from the tab list.
+                   Using c As New class_erstelle_combobox_seite1
+                       c.erstelleBox()
+                   End Using
+                   f.ComboBox1.SelectedIndex = f.TabControl1.TabPages.IndexOf(f.TabPage8)
                    Klick(f.Button10)
+                   Using cs As New class_save_read
+                       Assert.Contains("ComboBox1=Protokoll|", CStr(cs.leseIniKomplett("webcam_ge.ini")))
+                   End Using
                    f.TextBox1.Text = ""
                    f.Label52.Text = ""
                    f.ComboBox2.Text = "1"
